@@ -4,6 +4,7 @@ using System;
 using System.Runtime.InteropServices;
 using System.ComponentModel;
 using System.Windows.Forms;
+using AxHost = Stubs.AxHost;
 /// <summary>
 /// The GUID here must match the string passed to the base constructor; AxHost creates the control
 /// from the CLSID given in the constructor.

@@ -4,6 +4,7 @@ namespace AxAldaZa
     using System.Runtime.InteropServices;
     using System.ComponentModel;
     using System.Windows.Forms;
+    using AxHost = Stubs.AxHost;
 
 
     [DesignTimeVisible(true)]
@@ -14,7 +15,7 @@ namespace AxAldaZa
         /// Null until AttachInterfaces runs after the underlying control is created, and null again
         /// if that cast failed; every member checks it before calling through.
         /// </summary>
-        private AldaZa._DElnoRel ocx;
+        private AldaZa.IPdf417BarcodeWriter ocx;
         private AxElnoRelEventMulticaster eventMulticaster;
         private AxHost.ConnectionPointCookie cookie;
 
@@ -380,7 +381,7 @@ namespace AxAldaZa
                 // AttachInterfaces is where ocx gets its value; if the cast or GetOcx fails the
                 // exception is swallowed, ocx stays null, and every member then throws
                 // InvalidActiveXStateException instead of failing here.
-                this.ocx = ((AldaZa._DElnoRel)(this.GetOcx()));
+                this.ocx = ((AldaZa.IPdf417BarcodeWriter)(this.GetOcx()));
             }
             catch (System.Exception)
             {

@@ -6,7 +6,7 @@ namespace AxZenteNix {
     /// COM sees only the event interface, not a generated class interface.
     /// </summary>
     [ClassInterface(ClassInterfaceType.None)]
-    public class AxSolneTorQREventMulticaster : ZenteNix._DSolneTorQREvents
+    public class AxSolneTorQREventMulticaster : BIBWQRLib._DBiBwQREvents
     {
         private AxSolneTorQR parent;
 

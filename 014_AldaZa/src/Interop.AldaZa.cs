@@ -41,6 +41,25 @@ namespace AldaZa
     [ComImport()]
     public class ElnoRelClass : IPdf417BarcodeWriter, IPdf417Writer, _DElnoRelEvents_Event
     {
+        [DispId(1)]
+        public virtual extern bool TruncatedSymbol { get; set; }
+        [DispId(2)]
+        public virtual extern short Columns { get; set; }
+        [DispId(3)]
+        public virtual extern short Rows { get; set; }
+        [DispId(4)]
+        public virtual extern short ECCLevel { get; set; }
+        [DispId(5)]
+        public virtual extern short ModuleWidth { get; set; }
+        [DispId(6)]
+        public virtual extern short ModuleHeight { get; set; }
+        [DispId(7)]
+        public virtual extern short Orientation { get; set; }
+        [DispId(8)]
+        public virtual extern short ErrorCode { get; set; }
+        [DispId(9)]
+        public virtual extern short QuietZoneSize { get; set; }
+
         
         /// <summary>
         /// PDF417 Barcode Writer
@@ -108,6 +127,25 @@ namespace AldaZa
     [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface IPdf417BarcodeWriter
     {
+        [DispId(1)]
+        bool TruncatedSymbol { get; set; }
+        [DispId(2)]
+        short Columns { get; set; }
+        [DispId(3)]
+        short Rows { get; set; }
+        [DispId(4)]
+        short ECCLevel { get; set; }
+        [DispId(5)]
+        short ModuleWidth { get; set; }
+        [DispId(6)]
+        short ModuleHeight { get; set; }
+        [DispId(7)]
+        short Orientation { get; set; }
+        [DispId(8)]
+        short ErrorCode { get; set; }
+        [DispId(9)]
+        short QuietZoneSize { get; set; }
+
 
         /// <summary>
         /// PDF417 Barcode Writer

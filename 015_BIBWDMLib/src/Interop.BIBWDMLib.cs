@@ -39,6 +39,26 @@ namespace BIBWDMLib
     [TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FHidden)]
     public interface _DBiBwDM
     {
+        [DispId(1)]
+        short Orientation { get; set; }
+        [DispId(2)]
+        short QuietZoneSize { get; set; }
+        [DispId(3)]
+        short ErrorCode { get; set; }
+        [DispId(4)]
+        short CellSize { get; set; }
+        [DispId(5)]
+        bool EnableStructuredAppend { get; set; }
+        [DispId(6)]
+        int FileID { get; set; }
+        [DispId(7)]
+        short DMIndex { get; set; }
+        [DispId(8)]
+        short DMTotalNum { get; set; }
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [DispId(14)]
+        short GetDataMatrixSize(long hDIB, short StartX, short StartY);
+
         /// <summary>
         /// PreserveSig passes the control's return value straight back instead of turning a failure
         /// HRESULT into an exception, so callers must check the bool or int result themselves.
@@ -83,6 +103,26 @@ namespace BIBWDMLib
     [ComSourceInterfaces("BIBWDMLib._DBiBwDMEvents\0\0")]
     public class BiBwDMClass : _DBiBwDM, BiBwDM, _DBiBwDMEvents_Event
     {
+        [DispId(1)]
+        public virtual extern short Orientation { get; set; }
+        [DispId(2)]
+        public virtual extern short QuietZoneSize { get; set; }
+        [DispId(3)]
+        public virtual extern short ErrorCode { get; set; }
+        [DispId(4)]
+        public virtual extern short CellSize { get; set; }
+        [DispId(5)]
+        public virtual extern bool EnableStructuredAppend { get; set; }
+        [DispId(6)]
+        public virtual extern int FileID { get; set; }
+        [DispId(7)]
+        public virtual extern short DMIndex { get; set; }
+        [DispId(8)]
+        public virtual extern short DMTotalNum { get; set; }
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [DispId(14)]
+        public virtual extern short GetDataMatrixSize(long hDIB, short StartX, short StartY);
+
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType = MethodCodeType.Runtime)]
         [DispId(9)]
         public virtual extern bool SetBarcodeArrayLength([In] int Length);

@@ -14,6 +14,10 @@ namespace BIDIBLib
     [global::System.Runtime.InteropServices.InterfaceTypeAttribute(global::System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DBIDIB
     {
+        [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        [DispId(115)]
+        bool DeleteImageFile([MarshalAs(UnmanagedType.BStr)] string FileName);
+
 
         /// <summary>
         /// Every member has the same attribute pair. PreserveSig returns the declared value as it

@@ -16,6 +16,10 @@ namespace BIDIBLib
     [TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FLicensed | TypeLibTypeFlags.FControl)]
     public class BIDIBClass : _DBIDIB, BIDIB, _DBIDIBEvents_Event
     {
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [DispId(115)]
+        public virtual extern bool DeleteImageFile([MarshalAs(UnmanagedType.BStr)] string FileName);
+
         /// <summary>
         /// Each DispId must equal the dispatch ID in the type library. Late-bound callers invoke
         /// members by this number, so renumbering or reusing an ID sends calls to a different

@@ -6,7 +6,7 @@ namespace GalleDex
     using ComTypes = System.Runtime.InteropServices.ComTypes;
 
     internal sealed partial class _DTorteTraDMEvents_EventProvider :
-      _DTorteTraDMEvents_Event,
+      _DBiBrDMEvents_Event,
       System.IDisposable
     {
         private ComTypes.IConnectionPointContainer m_ConnectionPointContainer;
@@ -53,7 +53,7 @@ namespace GalleDex
 
         public void Dispose()
         {
-            this.Finalize();
+            typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
             // Cleanup already ran, so the finalizer must not repeat it.
             System.GC.SuppressFinalize(this);
         }

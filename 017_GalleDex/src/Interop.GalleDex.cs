@@ -29,6 +29,25 @@ namespace GalleDex
         "GalleDex._DBiBrDMEvents\0\0"), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FControl)]
     public class BiBrDMClass : _DBiBrDM, BiBrDM, _DBiBrDMEvents_Event
     {
+        [DispId(1)]
+        public virtual extern short rectLeftTopX { get; set; }
+        [DispId(2)]
+        public virtual extern short rectLeftTopY { get; set; }
+        [DispId(3)]
+        public virtual extern short rectHorizontalSize { get; set; }
+        [DispId(4)]
+        public virtual extern short rectVerticalSize { get; set; }
+        [DispId(5)]
+        public virtual extern short MinimalCellSize { get; set; }
+        [DispId(6)]
+        public virtual extern short MinimalQuietZoneSize { get; set; }
+        [DispId(7)]
+        public virtual extern short DMIndex { get; set; }
+        [DispId(8)]
+        public virtual extern short DMTotalNum { get; set; }
+        [DispId(9)]
+        public virtual extern int FileID { get; set; }
+
         /// <summary>
         /// PreserveSig returns the native result as declared instead of turning a failing HRESULT
         /// into an exception, so callers must check the returned codes themselves.
@@ -100,6 +119,25 @@ namespace GalleDex
     [ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch), Guid("09E36889-5746-4CF0-9637-4C27BD17484D"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface _DBiBrDM
     {
+        [DispId(1)]
+        short rectLeftTopX { get; set; }
+        [DispId(2)]
+        short rectLeftTopY { get; set; }
+        [DispId(3)]
+        short rectHorizontalSize { get; set; }
+        [DispId(4)]
+        short rectVerticalSize { get; set; }
+        [DispId(5)]
+        short MinimalCellSize { get; set; }
+        [DispId(6)]
+        short MinimalQuietZoneSize { get; set; }
+        [DispId(7)]
+        short DMIndex { get; set; }
+        [DispId(8)]
+        short DMTotalNum { get; set; }
+        [DispId(9)]
+        int FileID { get; set; }
+
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(11)]
         short ReleaseDataMatrixStruct(long DMStructHandle, short NumOfElements);
         [DispId(12), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]

@@ -57,7 +57,7 @@ namespace BIBRP417Lib
     /// </summary>
     public void Dispose()
     {
-      Finalize();
+      typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
       // Runs after the cleanup so the finalizer does not repeat it.
       GC.SuppressFinalize(this);
     }

@@ -16,6 +16,93 @@ namespace BIDISPLib
     [Guid("AAE94082-6225-4334-A761-D0501DD21662")]
     public interface _DBIDisp
     {
+        [DispId(-515)]
+        int hWnd { get; set; }
+        [DispId(-501)]
+        uint BackColor { get; set; }
+        [DispId(-518)]
+        string Caption { get; set; }
+        [DispId(-514)]
+        bool Enabled { get; set; }
+        [DispId(-512)]
+        stdole.StdFont Font { get; set; }
+        [DispId(-513)]
+        uint ForeColor { get; set; }
+        [DispId(2)]
+        enumAlignment Alignment { get; set; }
+        [DispId(3)]
+        bool AutoSize { get; set; }
+        [DispId(4)]
+        enum2State BlowUp { get; set; }
+        [DispId(5)]
+        uint BorderColor { get; set; }
+        [DispId(6)]
+        enumBorderStyle BorderStyle { get; set; }
+        [DispId(7)]
+        enumBorderThickness BorderThickness { get; set; }
+        [DispId(8)]
+        short ColorDepth { get; set; }
+        [DispId(9)]
+        enum2State DitherAuto { get; set; }
+        [DispId(10)]
+        string FileName { get; set; }
+        [DispId(11)]
+        int ImageHeight { get; set; }
+        [DispId(12)]
+        short ImageNumber { get; set; }
+        [DispId(13)]
+        int ImageWidth { get; set; }
+        [DispId(14)]
+        bool Invert { get; set; }
+        [DispId(15)]
+        enum2State Magnify { get; set; }
+        [DispId(16)]
+        enumMousePointer MousePointer { get; set; }
+        [DispId(17)]
+        stdole.StdPicture Picture { get; set; }
+        [DispId(18)]
+        enumRulerUnit RulerUnit { get; set; }
+        [DispId(19)]
+        enumRulers Rulers { get; set; }
+        [DispId(20)]
+        enumScaleDataType ScaleDataType { get; set; }
+        [DispId(21)]
+        enumScaleMode ScaleMode { get; set; }
+        [DispId(22)]
+        enumScrollBars ScrollBars { get; set; }
+        [DispId(23)]
+        short Version { get; set; }
+        [DispId(24)]
+        enum2State Zoom { get; set; }
+        [DispId(25)]
+        enum2State ZoomWithKeyboard { get; set; }
+        [DispId(26)]
+        long hDib { get; set; }
+        [DispId(27)]
+        long hDC { get; set; }
+        [DispId(28)]
+        short MouseX { get; set; }
+        [DispId(29)]
+        short MouseY { get; set; }
+        [DispId(30)]
+        double CustomZoom { get; set; }
+        [DispId(31)]
+        long HalfDIB { get; set; }
+        [DispId(32)]
+        bool Cut { get; set; }
+        [DispId(33)]
+        short Crop { get; set; }
+        [DispId(1)]
+        bool Mapping { get; set; }
+        [DispId(34)]
+        bool SelectImageArea { get; set; }
+        [DispId(35)]
+        long hDib32 { get; set; }
+        [DispId(36)]
+        bool SelectionRectDisplay { get; set; }
+        [DispId(37)]
+        short SelectionLineType { get; set; }
+
         
         /// <summary>
         /// Refresh Method
@@ -331,6 +418,93 @@ namespace BIDISPLib
     [ComImport()]
     public class BIDispClass : _DBIDisp, BIDisp, _DBIDispEvents_Event
     {
+        [DispId(-515)]
+        public virtual extern int hWnd { get; set; }
+        [DispId(-501)]
+        public virtual extern uint BackColor { get; set; }
+        [DispId(-518)]
+        public virtual extern string Caption { get; set; }
+        [DispId(-514)]
+        public virtual extern bool Enabled { get; set; }
+        [DispId(-512)]
+        public virtual extern stdole.StdFont Font { get; set; }
+        [DispId(-513)]
+        public virtual extern uint ForeColor { get; set; }
+        [DispId(2)]
+        public virtual extern enumAlignment Alignment { get; set; }
+        [DispId(3)]
+        public virtual extern bool AutoSize { get; set; }
+        [DispId(4)]
+        public virtual extern enum2State BlowUp { get; set; }
+        [DispId(5)]
+        public virtual extern uint BorderColor { get; set; }
+        [DispId(6)]
+        public virtual extern enumBorderStyle BorderStyle { get; set; }
+        [DispId(7)]
+        public virtual extern enumBorderThickness BorderThickness { get; set; }
+        [DispId(8)]
+        public virtual extern short ColorDepth { get; set; }
+        [DispId(9)]
+        public virtual extern enum2State DitherAuto { get; set; }
+        [DispId(10)]
+        public virtual extern string FileName { get; set; }
+        [DispId(11)]
+        public virtual extern int ImageHeight { get; set; }
+        [DispId(12)]
+        public virtual extern short ImageNumber { get; set; }
+        [DispId(13)]
+        public virtual extern int ImageWidth { get; set; }
+        [DispId(14)]
+        public virtual extern bool Invert { get; set; }
+        [DispId(15)]
+        public virtual extern enum2State Magnify { get; set; }
+        [DispId(16)]
+        public virtual extern enumMousePointer MousePointer { get; set; }
+        [DispId(17)]
+        public virtual extern stdole.StdPicture Picture { get; set; }
+        [DispId(18)]
+        public virtual extern enumRulerUnit RulerUnit { get; set; }
+        [DispId(19)]
+        public virtual extern enumRulers Rulers { get; set; }
+        [DispId(20)]
+        public virtual extern enumScaleDataType ScaleDataType { get; set; }
+        [DispId(21)]
+        public virtual extern enumScaleMode ScaleMode { get; set; }
+        [DispId(22)]
+        public virtual extern enumScrollBars ScrollBars { get; set; }
+        [DispId(23)]
+        public virtual extern short Version { get; set; }
+        [DispId(24)]
+        public virtual extern enum2State Zoom { get; set; }
+        [DispId(25)]
+        public virtual extern enum2State ZoomWithKeyboard { get; set; }
+        [DispId(26)]
+        public virtual extern long hDib { get; set; }
+        [DispId(27)]
+        public virtual extern long hDC { get; set; }
+        [DispId(28)]
+        public virtual extern short MouseX { get; set; }
+        [DispId(29)]
+        public virtual extern short MouseY { get; set; }
+        [DispId(30)]
+        public virtual extern double CustomZoom { get; set; }
+        [DispId(31)]
+        public virtual extern long HalfDIB { get; set; }
+        [DispId(32)]
+        public virtual extern bool Cut { get; set; }
+        [DispId(33)]
+        public virtual extern short Crop { get; set; }
+        [DispId(1)]
+        public virtual extern bool Mapping { get; set; }
+        [DispId(34)]
+        public virtual extern bool SelectImageArea { get; set; }
+        [DispId(35)]
+        public virtual extern long hDib32 { get; set; }
+        [DispId(36)]
+        public virtual extern bool SelectionRectDisplay { get; set; }
+        [DispId(37)]
+        public virtual extern short SelectionLineType { get; set; }
+
         /// <summary>
         /// Dispatch id -550 is the standard OLE id for Refresh. Hosts may call it by that id rather
         /// than by name, so it must stay -550 here and in _DBIDisp.

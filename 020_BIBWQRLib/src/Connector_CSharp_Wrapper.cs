@@ -41,6 +41,17 @@ namespace BIBWQRLib
 	[ComImport, ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FLicensed | TypeLibTypeFlags.FControl), Guid("B31CFD28-4476-4CBF-A465-FED4DDE54290"), ComSourceInterfaces("BIBWQRLib._DBiBwQREvents\0\0")]
 	public class BiBwQRClass : _DBiBwQR, BiBwQR, _DBiBwQREvents_Event
 	{
+        [DispId(1)]
+        public virtual extern short PixelSize { get; set; }
+        [DispId(2)]
+        public virtual extern short QuietZoneSize { get; set; }
+        [DispId(3)]
+        public virtual extern short Orientation { get; set; }
+        [DispId(4)]
+        public virtual extern short ECCLevel { get; set; }
+        [DispId(5)]
+        public virtual extern short ErrorCode { get; set; }
+
 		/// <summary>
 		/// PreserveSig returns the control's raw result instead of throwing; compare it with
 		/// enumBiBwQRErrorCodes, where 0 means success and negative values are failures.
@@ -91,6 +102,17 @@ namespace BIBWQRLib
 	[ComImport, Guid("7A9374D4-5FDB-483C-8DCC-BA8BCD593D8D"), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable), InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DBiBwQR
     {
+        [DispId(1)]
+        short PixelSize { get; set; }
+        [DispId(2)]
+        short QuietZoneSize { get; set; }
+        [DispId(3)]
+        short Orientation { get; set; }
+        [DispId(4)]
+        short ECCLevel { get; set; }
+        [DispId(5)]
+        short ErrorCode { get; set; }
+
         [DispId(8), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), PreserveSig]
 		int WriteQRBarcode(long hDIB, short StartX, short StartY);
         

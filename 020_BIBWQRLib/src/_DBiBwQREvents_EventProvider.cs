@@ -35,7 +35,7 @@ namespace BIBWQRLib
         {
             // Cleanup runs here, then finalization is suppressed so the garbage collector does not
             // run it again.
-            this.Finalize();
+            typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
             GC.SuppressFinalize(this);
         }
     }

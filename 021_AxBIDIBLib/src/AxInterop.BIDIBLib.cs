@@ -3,7 +3,7 @@ namespace AxBIDIBLib
     [System.ComponentModel.DesignTimeVisible(true)]
     [System.Windows.Forms.AxHost.ClsidAttribute("{d2797899-be27-4cdb-892f-4fdc26ea9ba9}")]
     [System.ComponentModel.DefaultEvent("URLLoadImageComplete")]
-    public class AxBIDIB : System.Windows.Forms.AxHost
+    public class AxBIDIB : Stubs.AxHost
     {
         /// <summary>
         /// This reference is null until AttachInterfaces succeeds, and every method checks it

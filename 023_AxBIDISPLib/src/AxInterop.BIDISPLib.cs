@@ -5,6 +5,7 @@ namespace AxBIDISPLib
     using System.Windows.Forms;
     using System.Drawing;
     using System.ComponentModel;
+    using AxHost = Stubs.AxHost;
     
     
     /// <summary>
@@ -304,7 +305,7 @@ namespace AxBIDISPLib
                 {
                     throw new AxHost.InvalidActiveXStateException("BorderColor", AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.BorderColor = System.Windows.Forms.AxHost.GetOleColorFromColor(value);
+                this.ocx.BorderColor = AxHost.GetOleColorFromColor(value);
             }
         }
 
@@ -561,7 +562,7 @@ namespace AxBIDISPLib
                 {
                     throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(System.Windows.Forms.AxHost.GetPictureFromIPicture(this.ocx.Picture)));
+                return ((System.Drawing.Image)(AxHost.GetPictureFromIPicture(this.ocx.Picture)));
             }
             set
             {
@@ -569,7 +570,7 @@ namespace AxBIDISPLib
                 {
                     throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertySet);
                 }
-                this.ocx.Picture = ((stdole.StdPicture)(System.Windows.Forms.AxHost.GetIPictureFromPicture(value)));
+                this.ocx.Picture = ((stdole.StdPicture)(AxHost.GetIPictureFromPicture(value)));
             }
         }
         
@@ -1538,7 +1539,7 @@ namespace AxBIDISPLib
             try
             {
                 this.eventMulticaster = new AxBIDispEventMulticaster(this);
-                this.cookie = new System.Windows.Forms.AxHost.ConnectionPointCookie(this.ocx, eventMulticaster, typeof(BIDISPLib._DBIDispEvents));
+                this.cookie = new AxHost.ConnectionPointCookie(this.ocx, eventMulticaster, typeof(BIDISPLib._DBIDispEvents));
             }
             catch (System.Exception)
             {

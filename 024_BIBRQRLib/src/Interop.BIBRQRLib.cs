@@ -32,6 +32,19 @@ namespace BIBRQRLib
     [ComImport, Guid("A8CCE446-14E9-45FF-B607-F3942534B3DF"), ComSourceInterfaces("BIBRQRLib._DBiBrQREvents\0\0"), TypeLibType(TypeLibTypeFlags.FCanCreate | TypeLibTypeFlags.FLicensed | TypeLibTypeFlags.FControl), ClassInterface(ClassInterfaceType.None)]
     public class BiBrQRClass : _DBiBrQR, BiBrQR, _DBiBrQREvents_Event
     {
+        [DispId(1)]
+        public virtual extern short rectLeftTopX { get; set; }
+        [DispId(2)]
+        public virtual extern short rectLeftTopY { get; set; }
+        [DispId(3)]
+        public virtual extern short rectHorizontalSize { get; set; }
+        [DispId(4)]
+        public virtual extern short rectVerticalSize { get; set; }
+        [DispId(5)]
+        public virtual extern short FilterSize { get; set; }
+        [DispId(6)]
+        public virtual extern short MinimalQuietZoneSize { get; set; }
+
         /// <summary>
         /// Each DispId here must equal the one on the same member of _DBiBrQR. The class only
         /// forwards to the native component, and a mismatch would call a different method.
@@ -84,6 +97,19 @@ namespace BIBRQRLib
     [Guid("6B1A3F05-8D1F-425B-89BD-4F6574D8282B"), ComImport, InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDispatchable)]
     public interface _DBiBrQR
     {
+        [DispId(1)]
+        short rectLeftTopX { get; set; }
+        [DispId(2)]
+        short rectLeftTopY { get; set; }
+        [DispId(3)]
+        short rectHorizontalSize { get; set; }
+        [DispId(4)]
+        short rectVerticalSize { get; set; }
+        [DispId(5)]
+        short FilterSize { get; set; }
+        [DispId(6)]
+        short MinimalQuietZoneSize { get; set; }
+
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(8)]
         short ReleaseQRStruct(long QRStructHandle, short NumOfElements);
         [DispId(9), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]

@@ -392,7 +392,7 @@ namespace BITIFFLib
 		public
 		void Dispose()
 		{
-			Finalize();
+			typeof(object).GetMethod("Finalize", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(this, null);
 			// Cleanup has already run here, so finalization is suppressed to keep it from running
 			// a second time.
 			System.GC.SuppressFinalize(this);

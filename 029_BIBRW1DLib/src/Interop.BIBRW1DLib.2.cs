@@ -15,6 +15,22 @@ namespace BIBRW1DLib {
     [ComImport()]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DBiBrw1D {
+        [DispId(1)]
+        short RectLeftTopX { get; set; }
+        [DispId(2)]
+        short RectLeftTopY { get; set; }
+        [DispId(3)]
+        short RectHorizontalSize { get; set; }
+        [DispId(4)]
+        short RectVerticalSize { get; set; }
+        [DispId(5)]
+        short BarcodeDirection { get; set; }
+        [DispId(6)]
+        short BarcodeStandard { get; set; }
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        [DispId(90)]
+        int GetBarCodeWidth(long hDIB, [MarshalAs(UnmanagedType.BStr)] string cBuffer, short iMinimalBarWidth, short iMinimalSpaceWidth, short iRatio, short iEmptyFrameSize, bool bOpacity, bool bWriteText);
+
         
         /// <summary>
         /// Reads a horizontal or vertical Codabar code. As on every member taking hDIB, the image

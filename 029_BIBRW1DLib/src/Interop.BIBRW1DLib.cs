@@ -12,6 +12,22 @@ namespace BIBRW1DLib
     [global::System.Runtime.InteropServices.ComImport()]
     public class BiBrw1DClass : global::BIBRW1DLib._DBiBrw1D, global::BIBRW1DLib.BiBrw1D, global::BIBRW1DLib._DBiBrw1DEvents_Event
     {
+        [global::System.Runtime.InteropServices.DispId(1)]
+        public virtual extern short RectLeftTopX { get; set; }
+        [global::System.Runtime.InteropServices.DispId(2)]
+        public virtual extern short RectLeftTopY { get; set; }
+        [global::System.Runtime.InteropServices.DispId(3)]
+        public virtual extern short RectHorizontalSize { get; set; }
+        [global::System.Runtime.InteropServices.DispId(4)]
+        public virtual extern short RectVerticalSize { get; set; }
+        [global::System.Runtime.InteropServices.DispId(5)]
+        public virtual extern short BarcodeDirection { get; set; }
+        [global::System.Runtime.InteropServices.DispId(6)]
+        public virtual extern short BarcodeStandard { get; set; }
+        [global::System.Runtime.CompilerServices.MethodImpl(global::System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+        [global::System.Runtime.InteropServices.DispId(90)]
+        public virtual extern int GetBarCodeWidth(long hDIB, [global::System.Runtime.InteropServices.MarshalAs(global::System.Runtime.InteropServices.UnmanagedType.BStr)] string cBuffer, short iMinimalBarWidth, short iMinimalSpaceWidth, short iRatio, short iEmptyFrameSize, bool bOpacity, bool bWriteText);
+
         /// <summary>
         /// Every member forwards to the COM object; there is no managed body. PreserveSig keeps
         /// each signature as written, so the declared return value is the whole result and no
