@@ -90,6 +90,8 @@ namespace Stubs
             IHostedComponent visual = component as IHostedComponent;
             if (visual != null)
                 visual.Attach(this);
+            else
+                Visible = false;    // a component with nothing to show is invisible at run time
             ocx = new DispatchProxy(component).GetTransparentProxy();
             AttachInterfaces();
             CreateSink();

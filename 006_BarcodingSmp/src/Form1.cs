@@ -785,7 +785,7 @@ namespace BarcodingSmp
 			//Restore the default for scale mode since Black Ice Display Object is reused for all
 			//MDI documents formed
 			frm.BIDisp.UpdateControl(0, 0, 0, 0);
-			frm.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.NORMAL;
+			frm.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.tifsmNoScale;
 			//Close the document
 			frm.Close();			
 		}

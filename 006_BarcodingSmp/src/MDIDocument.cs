@@ -15,6 +15,11 @@ namespace BarcodingSmp
 		public AxBIDISPLib.AxBIDisp BIDisp;
 		public AxGalleDex.AxBiBrDM  BiBrDM;
 		public AxBIBWDMLib.AxBiBwDM  BiBwDM;
+		public AxAldaZa.Pdf417BarcodeControl ElnoRel;
+		public AxBIBRP417Lib.AxBiBrP417 BiBrP417;
+		public AxZenteNix.AxSolneTorQR BiBwQR;
+		public AxBIBRQRLib.AxBiBrQR BiBrQR;
+		public AxBIBRW1DLib.AxBiBrw1D BiBrw1D;
 
 		private MDIDoc myDoc;
 
@@ -57,9 +62,19 @@ namespace BarcodingSmp
 			this.BIDisp = new AxBIDISPLib.AxBIDisp();
 			this.BiBrDM = new AxGalleDex.AxBiBrDM();
 			this.BiBwDM = new AxBIBWDMLib.AxBiBwDM();
+			this.ElnoRel = new AxAldaZa.Pdf417BarcodeControl();
+			this.BiBrP417 = new AxBIBRP417Lib.AxBiBrP417();
+			this.BiBwQR = new AxZenteNix.AxSolneTorQR();
+			this.BiBrQR = new AxBIBRQRLib.AxBiBrQR();
+			this.BiBrw1D = new AxBIBRW1DLib.AxBiBrw1D();
 			((System.ComponentModel.ISupportInitialize)(this.BIDisp)).BeginInit();
 			((System.ComponentModel.ISupportInitialize)(this.BiBrDM)).BeginInit();
 			((System.ComponentModel.ISupportInitialize)(this.BiBwDM)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(this.ElnoRel)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBrP417)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBwQR)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBrQR)).BeginInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBrw1D)).BeginInit();
 			this.SuspendLayout();
 			// 
 			// BIDisp
@@ -89,11 +104,61 @@ namespace BarcodingSmp
 			this.BiBwDM.Size = new System.Drawing.Size(100, 50);
 			this.BiBwDM.TabIndex = 4;
 			// 
+			// ElnoRel
+			// 
+			this.ElnoRel.Enabled = true;
+			this.ElnoRel.Location = new System.Drawing.Point(0, 216);
+			this.ElnoRel.Name = "ElnoRel";
+			this.ElnoRel.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("ElnoRel.OcxState")));
+			this.ElnoRel.Size = new System.Drawing.Size(100, 50);
+			this.ElnoRel.TabIndex = 5;
+			// 
+			// BiBrP417
+			// 
+			this.BiBrP417.Enabled = true;
+			this.BiBrP417.Location = new System.Drawing.Point(0, 280);
+			this.BiBrP417.Name = "BiBrP417";
+			this.BiBrP417.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("BiBrP417.OcxState")));
+			this.BiBrP417.Size = new System.Drawing.Size(100, 50);
+			this.BiBrP417.TabIndex = 6;
+			// 
+			// BiBwQR
+			// 
+			this.BiBwQR.Enabled = true;
+			this.BiBwQR.Location = new System.Drawing.Point(0, 344);
+			this.BiBwQR.Name = "BiBwQR";
+			this.BiBwQR.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("BiBwQR.OcxState")));
+			this.BiBwQR.Size = new System.Drawing.Size(100, 50);
+			this.BiBwQR.TabIndex = 7;
+			// 
+			// BiBrQR
+			// 
+			this.BiBrQR.Enabled = true;
+			this.BiBrQR.Location = new System.Drawing.Point(0, 408);
+			this.BiBrQR.Name = "BiBrQR";
+			this.BiBrQR.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("BiBrQR.OcxState")));
+			this.BiBrQR.Size = new System.Drawing.Size(100, 50);
+			this.BiBrQR.TabIndex = 8;
+			// 
+			// BiBrw1D
+			// 
+			this.BiBrw1D.Enabled = true;
+			this.BiBrw1D.Location = new System.Drawing.Point(0, 472);
+			this.BiBrw1D.Name = "BiBrw1D";
+			this.BiBrw1D.OcxState = ((System.Windows.Forms.AxHost.State)(resources.GetObject("BiBrw1D.OcxState")));
+			this.BiBrw1D.Size = new System.Drawing.Size(100, 50);
+			this.BiBrw1D.TabIndex = 9;
+			// 
 			// MDIDocument
 			// 
 			this.AutoScaleBaseSize = new System.Drawing.Size(5, 13);
 			this.BackColor = System.Drawing.Color.Silver;
 			this.ClientSize = new System.Drawing.Size(612, 373);
+			this.Controls.Add(this.ElnoRel);
+			this.Controls.Add(this.BiBrP417);
+			this.Controls.Add(this.BiBwQR);
+			this.Controls.Add(this.BiBrQR);
+			this.Controls.Add(this.BiBrw1D);
 			this.Controls.Add(this.BiBwDM);
 			this.Controls.Add(this.BiBrDM);
 			this.Controls.Add(this.BIDisp);
@@ -108,6 +173,11 @@ namespace BarcodingSmp
 			((System.ComponentModel.ISupportInitialize)(this.BIDisp)).EndInit();
 			((System.ComponentModel.ISupportInitialize)(this.BiBrDM)).EndInit();
 			((System.ComponentModel.ISupportInitialize)(this.BiBwDM)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(this.ElnoRel)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBrP417)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBwQR)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBrQR)).EndInit();
+			((System.ComponentModel.ISupportInitialize)(this.BiBrw1D)).EndInit();
 			this.ResumeLayout(false);
 
 		}

@@ -1,4 +1,4 @@
-namespace BarcodeSampleDM
+namespace BarcodingSmp
 {
     using System;
     using System.ComponentModel;

@@ -2,12 +2,12 @@ using vjw = System.Windows.Forms;
 using vjd = System.Drawing;
 using vjc = System.ComponentModel;
 
-namespace BarcodeSamplePDF417
+namespace BarcodingSmp
 {
 	/// <summary>
 	/// Summary description for AboutForm.
 	/// </summary>
-	public class AboutForm : vjw.Form
+	public class About : vjw.Form
 	{
 		private vjw.Label label4;
 		private vjw.Label label3;
@@ -19,7 +19,7 @@ namespace BarcodeSamplePDF417
 		private vjw.GroupBox groupBox1;
 		private vjc.IContainer components;
 
-        public AboutForm()
+        public About()
         {
             this.InitializeComponent();
         }
@@ -42,7 +42,7 @@ namespace BarcodeSamplePDF417
         private void InitializeComponent()
         {
             vjc.ComponentResourceManager resources
-                = new vjc.ComponentResourceManager(typeof(AboutForm));
+                = new vjc.ComponentResourceManager(typeof(About));
             this.label4 = new vjw.Label();
             this.label3 = new vjw.Label();
             this.label2 = new vjw.Label();

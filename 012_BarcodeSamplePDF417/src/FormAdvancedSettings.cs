@@ -2,7 +2,7 @@ using vjw = System.Windows.Forms;
 using vjd = System.Drawing;
 using vjc = System.ComponentModel;
 
-namespace BarcodeSamplePDF417
+namespace BarcodingSmp
 {
 	/// <summary>
 	/// Edits the public fields in place. Set them before showing the form; once OK passes every

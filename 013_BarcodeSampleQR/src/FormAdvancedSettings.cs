@@ -2,7 +2,7 @@ using System;
 using System.Drawing;
 using System.Windows.Forms;
 
-namespace BarcodeSampleQR
+namespace BarcodingSmp
 {
     /// <summary>
     /// Summary description for FormAdvancedSettings.

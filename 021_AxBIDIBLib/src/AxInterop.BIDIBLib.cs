@@ -20,7 +20,7 @@ namespace AxBIDIBLib
         /// Set only when CreateSink connects successfully. DetachSink relies on the surrounding
         /// catch when this is still null.
         /// </summary>
-        private System.Windows.Forms.AxHost.ConnectionPointCookie cookie;
+        private Stubs.AxHost.ConnectionPointCookie cookie;
 
         /// <summary>
         /// The string passed to the base constructor must match the ClsidAttribute on the class;
@@ -1272,7 +1272,7 @@ namespace AxBIDIBLib
                 this.eventMulticaster = new AxBIDIBEventMulticaster(this);
 
                 // Hook up the event handlers
-                this.cookie = new System.Windows.Forms.AxHost.ConnectionPointCookie(this.ocx, this.eventMulticaster, typeof(BIDIBLib._DBIDIBEvents));
+                this.cookie = new Stubs.AxHost.ConnectionPointCookie(this.ocx, this.eventMulticaster, typeof(BIDIBLib._DBIDIBEvents));
             }
 
             catch (System.Exception)
