@@ -124,6 +124,15 @@ namespace Stubs
                 int margin = Math.Max(16, Math.Max(region.Width, region.Height) / 4);
                 Rectangle crop = Rectangle.Intersect(new Rectangle(0, 0, width, height), Rectangle.Inflate(region, margin, margin));
                 Result r = Decode(px, width, crop, hints);
+                object turn;
+                // A PDF417 symbol read after a quarter turn has its points in the turned frame:
+                // its region gives its place.
+                if (r != null && format == BarcodeFormat.PDF_417 && r.ResultMetadata != null && r.ResultMetadata.TryGetValue(ResultMetadataType.ORIENTATION, out turn) && ((int)turn == 90 || (int)turn == 270))
+                {
+                    Result placed = new Result(r.Text, r.RawBytes, new[] { new ResultPoint(region.Left, region.Top), new ResultPoint(region.Right - 1, region.Bottom - 1) }, r.BarcodeFormat);
+                    placed.putAllMetadata(r.ResultMetadata);
+                    r = placed;
+                }
                 if (r != null && !found.Any(f => f.Text == r.Text && Bounds(f, 0).IntersectsWith(Bounds(r, 0))))
                     found.Add(r);
             }
@@ -136,7 +145,8 @@ namespace Stubs
             }
             foreach (Result r in found)
                 for (int i = 0; i < r.ResultPoints.Length; i++)
-                    r.ResultPoints[i] = new ResultPoint(r.ResultPoints[i].X + left, r.ResultPoints[i].Y + top);
+                    if (r.ResultPoints[i] != null)
+                        r.ResultPoints[i] = new ResultPoint(r.ResultPoints[i].X + left, r.ResultPoints[i].Y + top);
             return found.ToArray();
         }
 
@@ -159,7 +169,8 @@ namespace Stubs
             if (result == null || result.ResultPoints == null || result.ResultPoints.Length == 0)
                 return null;
             for (int i = 0; i < result.ResultPoints.Length; i++)
-                result.ResultPoints[i] = new ResultPoint(result.ResultPoints[i].X + crop.Left, result.ResultPoints[i].Y + crop.Top);
+                if (result.ResultPoints[i] != null)
+                    result.ResultPoints[i] = new ResultPoint(result.ResultPoints[i].X + crop.Left, result.ResultPoints[i].Y + crop.Top);
             return result;
         }
 
@@ -214,8 +225,9 @@ namespace Stubs
         /// <summary>The bounding box of a symbol's points, grown by a margin (left, top, width, height).</summary>
         public static Rectangle Bounds(Result r, int margin)
         {
-            float x0 = r.ResultPoints.Min(p => p.X), y0 = r.ResultPoints.Min(p => p.Y);
-            float x1 = r.ResultPoints.Max(p => p.X), y1 = r.ResultPoints.Max(p => p.Y);
+            ResultPoint[] pts = r.ResultPoints.Where(p => p != null).ToArray();
+            float x0 = pts.Min(p => p.X), y0 = pts.Min(p => p.Y);
+            float x1 = pts.Max(p => p.X), y1 = pts.Max(p => p.Y);
             return Rectangle.FromLTRB((int)x0 - margin, (int)y0 - margin, (int)Math.Ceiling(x1) + margin + 1, (int)Math.Ceiling(y1) + margin + 1);
         }
 
