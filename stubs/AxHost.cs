@@ -46,10 +46,13 @@ namespace Stubs
                 aboutBoxDelegate();
         }
 
-        /// <summary>The component is created: its properties may be read.</summary>
+        /// <summary>
+        /// The stand-ins keep no ambient properties (colours, font, enabled): the wrappers then
+        /// read the host control's own.
+        /// </summary>
         protected bool PropsValid()
         {
-            return component != null;
+            return false;
         }
 
         public object GetOcx()
