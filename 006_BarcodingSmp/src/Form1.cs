@@ -768,6 +768,7 @@ namespace BarcodingSmp
 				}	
 				frm.GetDocument().m_bDirty = false;
 				frm.GetDocument().m_szFileName = oFile.FileName;
+				frm.GetDocument().m_iImageFormat = nFilterIndex;
 				frm.Text = oFile.FileName;
 			}
 

@@ -212,6 +212,7 @@ namespace BarcodingSmp
 			else
 			{
 				e.Cancel = false;
+				BIDisp.DropDIB(BIDisp.hDib);
 				BIDisp.hDib = 0;
 			}
 		}
