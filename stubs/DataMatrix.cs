@@ -58,7 +58,7 @@ namespace Stubs
         {
             ErrorCode = NO_ERROR;
             if (src == null || CellSize < 1 || QuietZoneSize < 0 || Orientation < 0 || Orientation > 3 || data.Length == 0
-                || (EnableStructuredAppend && (DMTotalNum < 2 || DMTotalNum > 16 || DMIndex < 1 || DMIndex > DMTotalNum || FileID < 0 || FileID > 254 * 256 + 254)))
+                || (EnableStructuredAppend && (DMTotalNum < 2 || DMTotalNum > 16 || DMIndex < 1 || DMIndex > DMTotalNum || FileID < 0 || FileID > 254 * 254 - 1)))
             {
                 ErrorCode = PARAMETER_ERROR;
                 return null;
@@ -68,8 +68,8 @@ namespace Stubs
             {
                 cw.Add(STRUCTURED_APPEND);
                 cw.Add(((DMIndex - 1) << 4) | (17 - DMTotalNum));
-                cw.Add(Math.Max(1, FileID / 256));
-                cw.Add(Math.Max(1, FileID % 256));
+                cw.Add(FileID / 254 + 1);    // the file ID in two codewords of 1..254
+                cw.Add(FileID % 254 + 1);
             }
             for (int i = 0; i < data.Length; i++)
             {
@@ -201,7 +201,7 @@ namespace Stubs
             {
                 s.Index = (short)((cw[1] >> 4) + 1);
                 s.Total = (short)(17 - (cw[1] & 15));
-                s.FileId = cw[2] * 256 + cw[3];
+                s.FileId = (cw[2] - 1) * 254 + cw[3] - 1;
                 StringBuilder text = new StringBuilder();
                 for (int i = 4; i < cw.Length && cw[i] != 129; i++)
                 {

@@ -9,44 +9,9 @@ using Xunit;
 
 namespace BarcodingSmp.Tests
 {
-    public class ImageTests : IDisposable
+    /// <summary>The image jobs, which every C# program has.</summary>
+    public class ImageTests : ProgramTest
     {
-        private readonly Form1 main = new Form1();
-        private readonly string dir = Path.Combine(Path.GetTempPath(), "bc006-" + Guid.NewGuid().ToString("N"));
-
-        public ImageTests()
-        {
-            Directory.CreateDirectory(dir);
-            main.Show();
-        }
-
-        public void Dispose()
-        {
-            foreach (Form child in main.MdiChildren)
-                Ui.Field<MDIDoc>(child, "myDoc").m_bDirty = false;
-            main.Dispose();
-            Directory.Delete(dir, true);
-        }
-
-        private MDIDocument Active
-        {
-            get { return (MDIDocument)main.ActiveMdiChild; }
-        }
-
-        /// <summary>File > New Document with the dialog's fields: size, depth (0, 1, 2 for 1, 8, 24 bits) and colour (0 white, 1 black).</summary>
-        private MDIDocument New(int width, int height, int depth, int colour)
-        {
-            Ui.Run(() => Ui.Menu(main, "menuNew"), f =>
-            {
-                Ui.Type(f, "edtHORSIZE", width.ToString());
-                Ui.Type(f, "edtVERSIZE", height.ToString());
-                Ui.Field<ComboBox>(f, "cbBPS").SelectedIndex = depth;
-                Ui.Field<ComboBox>(f, "cbDIBCOLOR").SelectedIndex = colour;
-                Ui.Click(f, "OK");
-            });
-            return Active;
-        }
-
         [Fact]
         public void NewDocumentHasTheChosenSizeDepthAndColour()
         {
