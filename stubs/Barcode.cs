@@ -124,15 +124,8 @@ namespace Stubs
                 int margin = Math.Max(16, Math.Max(region.Width, region.Height) / 4);
                 Rectangle crop = Rectangle.Intersect(new Rectangle(0, 0, width, height), Rectangle.Inflate(region, margin, margin));
                 Result r = Decode(px, width, crop, hints);
-                object turn;
-                // A PDF417 symbol read after a quarter turn has its points in the turned frame:
-                // its region gives its place.
-                if (r != null && format == BarcodeFormat.PDF_417 && r.ResultMetadata != null && r.ResultMetadata.TryGetValue(ResultMetadataType.ORIENTATION, out turn) && ((int)turn == 90 || (int)turn == 270))
-                {
-                    Result placed = new Result(r.Text, r.RawBytes, new[] { new ResultPoint(region.Left, region.Top), new ResultPoint(region.Right - 1, region.Bottom - 1) }, r.BarcodeFormat);
-                    placed.putAllMetadata(r.ResultMetadata);
-                    r = placed;
-                }
+                if (r != null)
+                    r.putMetadata(ResultMetadataType.OTHER, Tight(px, width, region));
                 if (r != null && !found.Any(f => f.Text == r.Text && Bounds(f, 0).IntersectsWith(Bounds(r, 0))))
                     found.Add(r);
             }
@@ -144,10 +137,31 @@ namespace Stubs
                     found.AddRange(many.Where(r => r.ResultPoints != null && r.ResultPoints.Length > 0));
             }
             foreach (Result r in found)
+            {
                 for (int i = 0; i < r.ResultPoints.Length; i++)
                     if (r.ResultPoints[i] != null)
                         r.ResultPoints[i] = new ResultPoint(r.ResultPoints[i].X + left, r.ResultPoints[i].Y + top);
+                object place;
+                if (r.ResultMetadata != null && r.ResultMetadata.TryGetValue(ResultMetadataType.OTHER, out place))
+                    r.ResultMetadata[ResultMetadataType.OTHER] = new Rectangle(((Rectangle)place).X + left, ((Rectangle)place).Y + top, ((Rectangle)place).Width, ((Rectangle)place).Height);
+            }
             return found.ToArray();
+        }
+
+        /// <summary>The smallest box that holds the dark pixels of a region.</summary>
+        private static Rectangle Tight(byte[] px, int width, Rectangle region)
+        {
+            int x0 = int.MaxValue, y0 = int.MaxValue, x1 = -1, y1 = -1;
+            for (int y = region.Top; y < region.Bottom; y++)
+                for (int x = region.Left; x < region.Right; x++)
+                {
+                    int i = (y * width + x) * 4;
+                    if (px[i] * 114 + px[i + 1] * 587 + px[i + 2] * 299 < 128000)
+                    {
+                        x0 = Math.Min(x0, x); y0 = Math.Min(y0, y); x1 = Math.Max(x1, x); y1 = Math.Max(y1, y);
+                    }
+                }
+            return x1 < 0 ? region : Rectangle.FromLTRB(x0, y0, x1 + 1, y1 + 1);
         }
 
         /// <summary>One symbol in a part of the pixels, its points in the pixels' coordinates, or null.</summary>
@@ -222,9 +236,12 @@ namespace Stubs
             return regions;
         }
 
-        /// <summary>The bounding box of a symbol's points, grown by a margin (left, top, width, height).</summary>
+        /// <summary>The place of a symbol: the dark pixels of its region, else the box of its points grown by a margin.</summary>
         public static Rectangle Bounds(Result r, int margin)
         {
+            object place;
+            if (r.ResultMetadata != null && r.ResultMetadata.TryGetValue(ResultMetadataType.OTHER, out place))
+                return (Rectangle)place;
             ResultPoint[] pts = r.ResultPoints.Where(p => p != null).ToArray();
             float x0 = pts.Min(p => p.X), y0 = pts.Min(p => p.Y);
             float x1 = pts.Max(p => p.X), y1 = pts.Max(p => p.Y);

@@ -1107,7 +1107,9 @@ namespace BarcodingSmp
 				this.Cursor = System.Windows.Forms.Cursors.Default;
 				if (hDib !=0)   
 				{
+					frm.BIDisp.DropDIB(frm.BIDisp.hDib);
 					frm.BIDisp.hDib = hDib; 
+					frm.GetDocument().m_bDirty = true;
 					this.Refresh();
 				}
 				else

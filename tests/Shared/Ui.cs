@@ -8,6 +8,9 @@ using System.Reflection;
 using System.Windows.Forms;
 using Xunit;
 
+// Windows Forms serves one window at a time here: the test classes run one after another.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace BarcodingSmp.Tests
 {
     public static class Ui
@@ -31,17 +34,23 @@ namespace BarcodingSmp.Tests
                     string text = Field<string>(f, "msgbox_text");
                     if (text != null)
                         messages.Add(text);
-                    try
+                    Action<Form> answer = next < answers.Length ? answers[next++] : null;
+                    // Answered from the message loop, not in the tick, so that a dialog the
+                    // answer opens is seen by the next tick.
+                    f.BeginInvoke(new Action(() =>
                     {
-                        if (next >= answers.Length)
-                            throw new InvalidOperationException("Unexpected dialog: " + f.Text + " " + text);
-                        answers[next++](f);
-                    }
-                    catch (Exception e)
-                    {
-                        failure = failure ?? e;
-                        f.Close();
-                    }
+                        try
+                        {
+                            if (answer == null)
+                                throw new InvalidOperationException("Unexpected dialog: " + f.Text + " " + text);
+                            answer(f);
+                        }
+                        catch (Exception e)
+                        {
+                            failure = failure ?? e;
+                            f.Close();
+                        }
+                    }));
                 }
             };
             timer.Start();
@@ -58,6 +67,16 @@ namespace BarcodingSmp.Tests
                 throw new Exception("Answering a dialog failed", failure);
             Assert.True(next == answers.Length, "Dialogs answered: " + next + " of " + answers.Length + "; messages: " + string.Join(" | ", messages));
             return messages;
+        }
+
+        /// <summary>Lets the windows work for a while, as a user's pause does.</summary>
+        public static void Wait(int milliseconds)
+        {
+            for (DateTime end = DateTime.Now.AddMilliseconds(milliseconds); DateTime.Now < end; )
+            {
+                Application.DoEvents();
+                System.Threading.Thread.Sleep(20);
+            }
         }
 
         /// <summary>Presses the dialog's button with that text.</summary>
