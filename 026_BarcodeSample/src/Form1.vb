@@ -404,6 +404,7 @@ L1:
             pView.GetDocument.m_bDirty = False
             ' Set the right fileName
             pView.GetDocument.m_szFileName = dlg.FileName
+            pView.GetDocument.m_iImageFormat = dlg.FilterIndex
             ' Change the Caption to be the right FileName
             pView.Text = dlg.FileName
         End If
@@ -733,7 +734,9 @@ L1:
             If hDib <> 0 Then
                 ' If filtering completes successfully,
                 ' replace the current HDIB with new one
+                pView.BiDisp.DropDIB(pView.BiDisp.hDib)
                 pView.BiDisp.hDib = hDib
+                pView.GetDocument.m_bDirty = True
                 Me.Refresh()
             Else
                 MessageBox.Show("Filter error is occurred!", _

@@ -40,6 +40,7 @@ Public Class MDIView
             End If
         End If
         e.Cancel = False
+        BiDisp.DropDIB(BiDisp.hDib)
         BiDisp.hDib = 0
     End Sub
 
