@@ -495,7 +495,7 @@ namespace BarcodingSmp
 				short iBPS = dlgNewDIB.iBPS;
 				bool iColorIsWhite = dlgNewDIB.iColorIsWhite;
 
-				long hDib = (long)BiDIB.CreateEmptyDIB(iHORSIZE, iVERSIZE, iHORRES, iVERRES, iBPS, iColorIsWhite);
+				long hDib = (long)BiDIB.CreateEmptyDIB(iHORSIZE, iVERSIZE, (short)iHORRES, (short)iVERRES, iBPS, iColorIsWhite);
 
 				if( hDib > 0 )
 				{
@@ -770,6 +770,7 @@ namespace BarcodingSmp
 				}
 				pDocChild.GetDocument().m_bDirty = false;
 				pDocChild.GetDocument().m_szFileName = dlg.FileName;
+				pDocChild.GetDocument().m_iImageFormat = iFilter;
 				pDocChild.Text = dlg.FileName;
 			}					
 		}
@@ -783,7 +784,7 @@ namespace BarcodingSmp
 		{
 			MDIDocument ptrDoc = (MDIDocument)this.ActiveMdiChild;
 			ptrDoc.BIDisp.UpdateControl(0, 0, 0, 0);			
-			ptrDoc.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.SM_ALLISVISIBLE;
+			ptrDoc.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.tifsmFitToWindow;
 			ptrDoc.Close();
 		}
 
@@ -1082,7 +1083,9 @@ namespace BarcodingSmp
 				// A zero handle means the filter failed, and the display keeps its current image.
 				if (hDib!=0)
 				{
+					ptrDoc.BIDisp.DropDIB(ptrDoc.BIDisp.hDib);
 					ptrDoc.BIDisp.hDib = hDib;
+					ptrDoc.GetDocument().m_bDirty = true;
 					this.Refresh();
 				}
 				else

@@ -46,12 +46,12 @@ namespace BarcodingSmp
         }
 
 		/// <summary>
-		/// The getter adds 1 because ButtonOK_Click stores the selected index, turning index 7 back
-		/// into the listed 8. The setter stores the value as given.
+		/// The list's index is stored: the setter shows the value in the list, and the getter adds
+		/// 1, turning index 7 back into the listed 8.
 		/// </summary>
 		public int PixelSize
 		{
-			set {iPixelSize=value;}
+			set {iPixelSize=value-1; IDC_COMBO_PIXELSIZE.SelectedIndex=iPixelSize;}
 			get {return (iPixelSize+1);}
 		}
 
@@ -60,12 +60,12 @@ namespace BarcodingSmp
 		/// </summary>
 		public int QuietZoneSize
 		{
-			set {iQuietZoneSize=value;}
+			set {iQuietZoneSize=value-1; IDC_COMBO_QUIETZONESIZE.SelectedIndex=iQuietZoneSize;}
 			get {return (iQuietZoneSize+1);}
 		}
 		public int ErrorCorrectionLevel
 		{
-			set {iErrorCorrectionLevel=value;}
+			set {iErrorCorrectionLevel=value; IDC_COMBO_ERRORCORRECTIONLEVEL.SelectedIndex=value;}
 			// The stored index equals the level, since its list starts at 0.
 			get {return (iErrorCorrectionLevel);}
 		}

@@ -151,7 +151,8 @@ namespace BarcodingSmp.Tests
         [Fact]
         public void TheSampleImageBesideTheProgramOpensAtStart()
         {
-            string sample = Path.Combine(Application.StartupPath, "DM_TEST.tif");
+            string name = new Dictionary<string, string> { { "DataMatrix", "DM" }, { "QR", "QR" }, { "PDF417", "P417" }, { "Linear", "1D" } }[typeof(Form1).Assembly.GetName().Name.Substring(13)];
+            string sample = Path.Combine(Application.StartupPath, name + "_TEST.tif");
             new BITiff().SaveDIBInTiffFormat(sample, new BIDIB().CreateEmptyDIB(30, 20, 200, 200, 8, true), 202, false);
             try
             {

@@ -25,8 +25,16 @@ namespace BarcodingSmp.Tests
             int next = 0;
             Exception failure = null;
             var timer = new Timer { Interval = 30 };
+            DateTime deadline = DateTime.Now.AddSeconds(30);
             timer.Tick += delegate
             {
+                if (DateTime.Now > deadline)
+                {
+                    // A dialog that nothing answers would hang the run: close it and fail.
+                    failure = failure ?? new TimeoutException("A dialog was left open");
+                    foreach (Form f in Application.OpenForms.Cast<Form>().Where(x => x.Modal).ToArray())
+                        f.Close();
+                }
                 foreach (Form f in Application.OpenForms.Cast<Form>().ToArray())
                 {
                     if (!f.Modal || !f.Visible || !seen.Add(f))

@@ -20,7 +20,15 @@ Public Module Ui
         Dim nextAnswer As Integer = 0
         Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 30}
+        Dim deadline As DateTime = DateTime.Now.AddSeconds(30)
         AddHandler timer.Tick, Sub()
+                                   If DateTime.Now > deadline Then
+                                       ' A dialog that nothing answers would hang the run: close it and fail.
+                                       If failure Is Nothing Then failure = New TimeoutException("A dialog was left open")
+                                       For Each d As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray()
+                                           d.Close()
+                                       Next
+                                   End If
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                        If Not f.Modal OrElse Not f.Visible OrElse Not seen.Add(f) Then Continue For
                                        Dim text As String = Field(Of String)(f, "msgbox_text")
