@@ -503,11 +503,11 @@ BMPError:
 
 			End Select
 
-			' Only the file name and caption follow the new target. m_iImageFormat is left
-			' unchanged here.
+			' The file name, format and caption follow the new target.
 			mdiview.GetDocument().m_bDirty = False
 			' double check
 			mdiview.GetDocument().m_szFileName = dlgSave.FileName
+			mdiview.GetDocument().m_iImageFormat = dlgSave.FilterIndex
 			mdiview.Text = dlgSave.FileName
 
 		End If
@@ -837,7 +837,9 @@ BMPError:
 			Cursor = Cursors.Default
 
 			If hDibProcess <> 0 Then
+				ActiveChild.BiDisp.DropDIB(ActiveChild.BiDisp.hDib)
 				ActiveChild.BiDisp.hDib = hDibProcess
+				ActiveChild.GetDocument().m_bDirty = True
 				Refresh()
 			Else
 				MessageBox.Show("Filter error is occurred!", "Barcode QR Sample", _

@@ -26,15 +26,30 @@ Partial Class MDIView
     Friend WithEvents BiDisp As AxBIDISPLib.AxBIDisp
     Friend WithEvents BiBrDM As AxGalleDex.AxBiBrDM
     Friend WithEvents BiBwDM As AxBIBWDMLib.AxBiBwDM
+    Friend WithEvents BiBrQR As AxBIBRQRLib.AxBiBrQR
+    Friend WithEvents BiBwQR As AxZenteNix.AxSolneTorQR
+    Friend WithEvents ElnoRel As AxAldaZa.Pdf417BarcodeControl
+    Friend WithEvents BiBrP417 As AxBIBRP417Lib.AxBiBrP417
+    Friend WithEvents BiBrw1D As AxBIBRW1DLib.AxBiBrw1D
     <System.Diagnostics.DebuggerStepThrough()> _
         Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(MDIView))
         Me.BiDisp = New AxBIDISPLib.AxBIDisp
         Me.BiBrDM = New AxGalleDex.AxBiBrDM
         Me.BiBwDM = New AxBIBWDMLib.AxBiBwDM
+        Me.BiBrQR = New AxBIBRQRLib.AxBiBrQR
+        Me.BiBwQR = New AxZenteNix.AxSolneTorQR
+        Me.ElnoRel = New AxAldaZa.Pdf417BarcodeControl
+        Me.BiBrP417 = New AxBIBRP417Lib.AxBiBrP417
+        Me.BiBrw1D = New AxBIBRW1DLib.AxBiBrw1D
         CType(Me.BiDisp, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.BiBrDM, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.BiBwDM, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BiBrQR, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BiBwQR, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ElnoRel, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BiBrP417, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.BiBrw1D, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'BiDisp
@@ -63,11 +78,61 @@ Partial Class MDIView
         Me.BiBwDM.Size = New System.Drawing.Size(100, 50)
         Me.BiBwDM.TabIndex = 2
         '
+        'BiBrQR
+        '
+        Me.BiBrQR.Enabled = True
+        Me.BiBrQR.Location = New System.Drawing.Point(32, 256)
+        Me.BiBrQR.Name = "BiBrQR"
+        Me.BiBrQR.OcxState = CType(resources.GetObject("BiBrQR.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.BiBrQR.Size = New System.Drawing.Size(100, 50)
+        Me.BiBrQR.TabIndex = 3
+        '
+        'BiBwQR
+        '
+        Me.BiBwQR.Enabled = True
+        Me.BiBwQR.Location = New System.Drawing.Point(32, 320)
+        Me.BiBwQR.Name = "BiBwQR"
+        Me.BiBwQR.OcxState = CType(resources.GetObject("BiBwQR.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.BiBwQR.Size = New System.Drawing.Size(100, 50)
+        Me.BiBwQR.TabIndex = 4
+        '
+        'ElnoRel
+        '
+        Me.ElnoRel.Enabled = True
+        Me.ElnoRel.Location = New System.Drawing.Point(32, 384)
+        Me.ElnoRel.Name = "ElnoRel"
+        Me.ElnoRel.OcxState = CType(resources.GetObject("ElnoRel.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.ElnoRel.Size = New System.Drawing.Size(100, 50)
+        Me.ElnoRel.TabIndex = 5
+        '
+        'BiBrP417
+        '
+        Me.BiBrP417.Enabled = True
+        Me.BiBrP417.Location = New System.Drawing.Point(32, 448)
+        Me.BiBrP417.Name = "BiBrP417"
+        Me.BiBrP417.OcxState = CType(resources.GetObject("BiBrP417.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.BiBrP417.Size = New System.Drawing.Size(100, 50)
+        Me.BiBrP417.TabIndex = 6
+        '
+        'BiBrw1D
+        '
+        Me.BiBrw1D.Enabled = True
+        Me.BiBrw1D.Location = New System.Drawing.Point(32, 512)
+        Me.BiBrw1D.Name = "BiBrw1D"
+        Me.BiBrw1D.OcxState = CType(resources.GetObject("BiBrw1D.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.BiBrw1D.Size = New System.Drawing.Size(100, 50)
+        Me.BiBrw1D.TabIndex = 7
+        '
         'MDIView
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.BackColor = System.Drawing.Color.Silver
         Me.ClientSize = New System.Drawing.Size(552, 373)
+        Me.Controls.Add(Me.BiBrQR)
+        Me.Controls.Add(Me.BiBwQR)
+        Me.Controls.Add(Me.ElnoRel)
+        Me.Controls.Add(Me.BiBrP417)
+        Me.Controls.Add(Me.BiBrw1D)
         Me.Controls.Add(Me.BiBwDM)
         Me.Controls.Add(Me.BiBrDM)
         Me.Controls.Add(Me.BiDisp)
@@ -77,6 +142,11 @@ Partial Class MDIView
         CType(Me.BiDisp, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.BiBrDM, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.BiBwDM, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BiBrQR, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BiBwQR, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ElnoRel, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BiBrP417, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.BiBrw1D, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
