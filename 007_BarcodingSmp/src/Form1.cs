@@ -694,6 +694,7 @@ namespace BarcodingSmp
 				}
 				doc.GetDocument().m_bDirty = false;
 				doc.GetDocument().m_szFileName = dlg.FileName;
+				doc.GetDocument().m_iImageFormat = iFilterIndex;
 				// The window caption tracks the file path, as it does when a file is opened.
 				doc.Text = dlg.FileName;
 			}
@@ -708,7 +709,7 @@ namespace BarcodingSmp
 		{
 			MDIDocument doc = (MDIDocument) this.ActiveMdiChild;	
 			doc.BIDisp.UpdateControl(0,0,0,0);
-			doc.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.BIDISP_SCALEMODE_DIB;
+			doc.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.tifsmNoScale;
 			doc.Close();
 		}
 
