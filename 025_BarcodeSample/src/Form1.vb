@@ -434,6 +434,7 @@ L1:
             'update document
             CurView.GetDocument.m_bDirty = False
             CurView.GetDocument.m_szFileName = Dlg.FileName
+            CurView.GetDocument.m_iImageFormat = Dlg.FilterIndex
             CurView.Text = Dlg.FileName
 
         End If
