@@ -166,7 +166,7 @@ namespace Stubs
                     case INTERLEAVED25: w = new ITFWriter(); break;
                     case PLESSEY: w = new PlesseyWriter(); break;
                     case UPCA: w = new EAN13Writer(); text = "0" + text; break;    // UPC-A is EAN-13 led by 0
-                    default: w = new UPCEWriter(); break;
+                    default: w = new UPCEWriter(); text = text.Length == 6 ? "0" + text : text; break;    // six digits: number system 0
                 }
                 if (standard == CODE39 && text.Any(c => c == '*'))
                     return null;
@@ -342,9 +342,9 @@ namespace Stubs
                     return null;
                 return r.Text;
             }
-            catch (ReaderException)
+            catch (Exception)
             {
-                return null;
+                return null;    // ZXing.Net's readers also throw NullReferenceException on some rows
             }
         }
     }

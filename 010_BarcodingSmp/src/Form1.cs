@@ -1166,6 +1166,7 @@ namespace BarcodingSmp
 
 				pDocument.GetDocument().m_bDirty = false;
 				pDocument.GetDocument().m_szFileName = objSaveFileDialog.FileName;
+				pDocument.GetDocument().m_iImageFormat = objSaveFileDialog.FilterIndex;
 				// The window caption follows the new file name.
 				pDocument.Text = objSaveFileDialog.FileName;
 
@@ -1183,7 +1184,7 @@ namespace BarcodingSmp
 			MDIDocument pDocument = (MDIDocument)ActiveMdiChild;
 
 			pDocument.BIDisp.UpdateControl(0,0,0,0);
-			pDocument.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.NO_SCALE;
+			pDocument.BIDisp.ScaleMode = BIDISPLib.enumScaleMode.tifsmNoScale;
 		
 			//Close Frame
 			pDocument.Close();
@@ -2001,7 +2002,7 @@ namespace BarcodingSmp
 					top = pDocument.BiBrw1D.GetLeftTopY();
 					right = pDocument.BiBrw1D.GetRightBottomX();
 					bottom = pDocument.BiBrw1D.GetRightBottomY();
-					orientation = pDocument.BiBrw1D.GetOrientation();
+					orientation = (short)pDocument.BiBrw1D.GetOrientation();
 					barNoPerBarCode = pDocument.BiBrw1D.GetBarNumber();
 
 					if (barCodePositionStructValue)
@@ -2082,7 +2083,7 @@ namespace BarcodingSmp
 
 				switch (errorCode)
 				{
-					case (short)eBIBRW1DErrorCode.ERR_NO_ERROR:
+					case (short)BIBRW1DLib.enumBarCodeErrors.BARCODE_NO_ERROR:
 						//Remove previous DIB and attach the DIB from BarCode writer
 						pDocument.BIDisp.DropDIB(pDocument.BIDisp.hDib);
 
@@ -2091,19 +2092,19 @@ namespace BarcodingSmp
 						pDocument.GetDocument().m_bDirty = true;//For DIB saving
 						break;
 
-					case (short)eBIBRW1DErrorCode.ERR_INVALID_PARAMETER:
+					case (short)BIBRW1DLib.enumBarCodeErrors.BARCODE_PARAMETER_ERROR:
 						MessageBox.Show("Invalid parameters!", "Barcode Sample", MessageBoxButtons.OK, MessageBoxIcon.Error);
 						break;
 
-					case (short)eBIBRW1DErrorCode.ERR_MEMORY:
+					case (short)BIBRW1DLib.enumBarCodeErrors.BARCODE_MEMORY_ERROR:
 						MessageBox.Show("Memory error!", "Barcode Sample", MessageBoxButtons.OK, MessageBoxIcon.Error);
 						break;
 
-					case (short)eBIBRW1DErrorCode.ERR_READ_BARCODE_VALUE:
+					case (short)BIBRW1DLib.enumBarCodeErrors.BARCODE_INVALID_BARCODE_VALUE:
 						MessageBox.Show("Invalid barcode value!", "Barcode Sample", MessageBoxButtons.OK, MessageBoxIcon.Error);
 						break;
 
-					case (short)eBIBRW1DErrorCode.ERR_INSUFFICIENT_SPACE:
+					case (short)BIBRW1DLib.enumBarCodeErrors.BARCODE_NOT_ENOUGH_SPACE:
 						MessageBox.Show("Not enough space on given rectangle for barcode!", "Barcode Sample", MessageBoxButtons.OK, MessageBoxIcon.Error);
 						break;
 
@@ -2133,7 +2134,9 @@ namespace BarcodingSmp
                 if (hDIB != 0)
                 {
                     // Attach resultant image to display window
+                    pDocument.BIDisp.DropDIB(pDocument.BIDisp.hDib);
                     pDocument.BIDisp.hDib = hDIB;
+                    pDocument.GetDocument().m_bDirty = true;
                     Refresh();
                 }
                 else

@@ -745,7 +745,6 @@ namespace BarcodingSmp
 			}
 			BarcodeStr = EDTString.Text;
 			CreateOutput();
-			rRight = 0;
 			Close();
 			DialogResult = DialogResult.OK;
 		}
@@ -1051,6 +1050,7 @@ namespace BarcodingSmp
 					oDoc.BiBrw1D.RectLeftTopY = 0;
 					oDoc.BiBrw1D.RectHorizontalSize = 0;
 					oDoc.BiBrw1D.RectVerticalSize = 0;
+					oDoc.BiBrw1D.BarcodeStandard = (Int16)IDC_COMBO_CODING.SelectedIndex;
 					m_Width = oDoc.BiBrw1D.GetBarCodeWidth(pDib, EDTString.Text, BarWidth, SpaceWidth, Ratio, EmptySize, bOpacity, bShowText);
 					// The height is a third of the measured width; for example, 300 px wide gives
 					// 100 px high.
