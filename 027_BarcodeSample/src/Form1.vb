@@ -413,6 +413,7 @@ Public Class Form1
 
             mView.GetDocument().m_bDirty = False
             mView.GetDocument().m_szFileName = dlg.FileName
+            mView.GetDocument().m_iImageFormat = dlg.FilterIndex
             ' The window caption follows the new file name.
             mView.Text = dlg.FileName
         End If
@@ -1373,7 +1374,9 @@ Public Class Form1
             Cursor = Cursors.Default
 
             If hImage <> 0 Then
+                mView.BiDisp.DropDIB(mView.BiDisp.hDib)
                 mView.BiDisp.hDib = hImage
+                mView.GetDocument().m_bDirty = True
                 Me.Refresh()
             Else
                 MessageBox.Show("Filter error is occurred!", "Linear Barcode Sample", MessageBoxButtons.OK, MessageBoxIcon.Warning)

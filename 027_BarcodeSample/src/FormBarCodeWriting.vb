@@ -228,7 +228,6 @@ Public Class FormBarCodeWriting
         BarcodeStr = EDTString.Text
 
         CreateOutput()
-        rRight = 0
         Me.Close()
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
@@ -245,6 +244,8 @@ Public Class FormBarCodeWriting
             EDTString.Text = "1234567"
         ElseIf (IDC_COMBO_CODING.SelectedIndex = 5) Then
             EDTString.Text = "123456789012"
+        ElseIf (IDC_COMBO_CODING.SelectedIndex = 10) Then
+            EDTString.Text = "12345678901"
         ElseIf (IDC_COMBO_CODING.SelectedIndex = 11) Then
             EDTString.Text = "123456"
         Else
@@ -578,7 +579,7 @@ Public Class FormBarCodeWriting
         ' text CBool cannot convert (for example "123sample321") throws. Both cases end in the 400
         ' x 100 default.
         Try
-            If CBool(EDTString.Text) Then
+            If EDTString.Text.Length > 0 Then
                 Dim pview As MDIView = CType(pparent.ActiveMdiChild, MDIView)
                 If Not pview.IsMdiChild Then
                     m_Width = 400
@@ -591,6 +592,7 @@ Public Class FormBarCodeWriting
                 pview.BiBrw1D.RectLeftTopY = 0
                 pview.BiBrw1D.RectHorizontalSize = 0
                 pview.BiBrw1D.RectVerticalSize = 0
+                pview.BiBrw1D.BarcodeStandard = IDC_COMBO_CODING.SelectedIndex
                 m_Width = CDbl(pview.BiBrw1D.GetBarCodeWidth(hDIB, EDTString.Text, BarWidth, SpaceWidth, Ratio, EmptySize, iOpacity, bShowText))
                 ' Height is a third of the measured width, so 600 pixels wide gives 200 high.
                 m_Height = m_Width / 3
