@@ -190,11 +190,11 @@ namespace Stubs
 
         /// <summary>
         /// The bounding boxes of the groups of dark pixels: the image is cut into cells of 4 x 4
-        /// pixels and dark cells no more than three cells apart make one group.
+        /// pixels and dark cells no more than reach cells apart make one group.
         /// </summary>
-        public static List<Rectangle> Regions(byte[] px, int width, int height)
+        public static List<Rectangle> Regions(byte[] px, int width, int height, int reach = 3)
         {
-            const int cell = 4, reach = 3;
+            const int cell = 4;
             int cw = (width + cell - 1) / cell, ch = (height + cell - 1) / cell;
             bool[] dark = new bool[cw * ch];
             for (int y = 0; y < height; y++)

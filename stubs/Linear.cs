@@ -253,8 +253,12 @@ namespace Stubs
                 : Rectangle.Intersect(new Rectangle(0, 0, src.Width, src.Height), new Rectangle(RectLeftTopX, RectLeftTopY, RectHorizontalSize, RectVerticalSize));
             if (r.Width <= 0 || r.Height <= 0)
                 return null;
+            AreaOrigin = r.Location;
             return Gray.From(src).Crop(r);
         }
+
+        /// <summary>Where the last area read lies in its image.</summary>
+        private Point AreaOrigin;
 
         /// <summary>
         /// Reads rows across the upright image: the value most rows agree on wins, and the score is
@@ -300,7 +304,8 @@ namespace Stubs
                 votes.TryGetValue(v, out n);
                 votes[v] = n + 1;
             }
-            if (votes.Count == 0)
+            // A value read on one row only may be a chance reading.
+            if (votes.Count == 0 || votes.Values.Max() < 2)
                 return null;
             var top = votes.OrderByDescending(kv => kv.Value).First();
             hits = top.Value;
