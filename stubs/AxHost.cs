@@ -40,12 +40,6 @@ namespace Stubs
             aboutBoxDelegate = d;
         }
 
-        public void ShowAboutBox()
-        {
-            if (aboutBoxDelegate != null)
-                aboutBoxDelegate();
-        }
-
         /// <summary>
         /// The stand-ins keep no ambient properties (colours, font, enabled): the wrappers then
         /// read the host control's own.
@@ -105,9 +99,6 @@ namespace Stubs
             if (disposing && component != null)
             {
                 DetachSink();
-                IDisposable d = component as IDisposable;
-                if (d != null)
-                    d.Dispose();
                 component = null;
                 ocx = null;
             }

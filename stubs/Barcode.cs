@@ -126,7 +126,7 @@ namespace Stubs
                 Result r = Decode(px, width, crop, hints);
                 if (r != null)
                     r.putMetadata(ResultMetadataType.OTHER, Tight(px, width, region));
-                if (r != null && !found.Any(f => f.Text == r.Text && Bounds(f, 0).IntersectsWith(Bounds(r, 0))))
+                if (r != null && !found.Any(f => f.Text == r.Text && Bounds(f).IntersectsWith(Bounds(r))))
                     found.Add(r);
             }
             if (found.Count == 0)
@@ -236,8 +236,8 @@ namespace Stubs
             return regions;
         }
 
-        /// <summary>The place of a symbol: the dark pixels of its region, else the box of its points grown by a margin.</summary>
-        public static Rectangle Bounds(Result r, int margin)
+        /// <summary>The place of a symbol: the dark pixels of its region, else the box of its points.</summary>
+        public static Rectangle Bounds(Result r)
         {
             object place;
             if (r.ResultMetadata != null && r.ResultMetadata.TryGetValue(ResultMetadataType.OTHER, out place))
@@ -245,7 +245,7 @@ namespace Stubs
             ResultPoint[] pts = r.ResultPoints.Where(p => p != null).ToArray();
             float x0 = pts.Min(p => p.X), y0 = pts.Min(p => p.Y);
             float x1 = pts.Max(p => p.X), y1 = pts.Max(p => p.Y);
-            return Rectangle.FromLTRB((int)x0 - margin, (int)y0 - margin, (int)Math.Ceiling(x1) + margin + 1, (int)Math.Ceiling(y1) + margin + 1);
+            return Rectangle.FromLTRB((int)x0, (int)y0, (int)Math.Ceiling(x1) + 1, (int)Math.Ceiling(y1) + 1);
         }
 
         /// <summary>The direction from one point of a symbol to another, in whole degrees 0..359.</summary>

@@ -191,7 +191,7 @@ namespace Stubs
         /// </summary>
         protected override Symbol Describe(Result r)
         {
-            Symbol s = new Symbol { Text = r.Text, Bounds = Bounds(r, 0) };
+            Symbol s = new Symbol { Text = r.Text, Bounds = Bounds(r) };
             // The detector's points run top-left, bottom-left, bottom-right, top-right of the
             // upright symbol: the bottom edge gives the turn.
             if (r.ResultPoints.Length >= 3)

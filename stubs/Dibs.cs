@@ -13,11 +13,6 @@ namespace Stubs
         private static readonly Dictionary<long, Bitmap> table = new Dictionary<long, Bitmap>();
         private static long next = 1;
 
-        public static int Count
-        {
-            get { lock (table) return table.Count; }
-        }
-
         public static long Add(Bitmap bmp)
         {
             if (bmp == null)

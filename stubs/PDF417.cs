@@ -138,7 +138,7 @@ namespace Stubs
 
         protected override Symbol Describe(Result r)
         {
-            Symbol s = new Symbol { Text = r.Text, Bounds = Bounds(r, 0) };
+            Symbol s = new Symbol { Text = r.Text, Bounds = Bounds(r) };
             object level;
             if (r.ResultMetadata != null && r.ResultMetadata.TryGetValue(ResultMetadataType.ORIENTATION, out level))
                 s.Angle = (int)level;

@@ -101,7 +101,7 @@ namespace Stubs
 
         protected override Symbol Describe(Result r)
         {
-            Symbol s = new Symbol { Text = r.Text, Bounds = Bounds(r, 0) };
+            Symbol s = new Symbol { Text = r.Text, Bounds = Bounds(r) };
             // The finder patterns come bottom-left, top-left, top-right: the top edge gives the turn.
             if (r.ResultPoints.Length >= 3)
                 s.Angle = Angle(r.ResultPoints[1], r.ResultPoints[2]);

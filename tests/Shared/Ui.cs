@@ -153,7 +153,7 @@ namespace BarcodingSmp.Tests
             typeof(ToolBar).GetMethod("OnButtonClick", Any).Invoke(bar, new object[] { new ToolBarButtonClickEventArgs(Field<ToolBarButton>(f, button)) });
         }
 
-        /// <summary>Calls a method of the form that takes no arguments.</summary>
+        /// <summary>Calls a method of an object, private ones too.</summary>
         public static object Call(object o, string method, params object[] args)
         {
             return o.GetType().GetMethod(method, Any).Invoke(o, args);
