@@ -659,6 +659,7 @@ namespace BarcodingSmp
                     pDoc.BiBwQR.PixelSize = (short)PixelSize;
                     pDoc.BiBwQR.QuietZoneSize = (short)QuietZoneSize;
                     pDoc.BiBwQR.Orientation = (short)Rotation;
+                    pDoc.BiBwQR.ECCLevel = (short)ErrorCorrectionLevel;
                     
                     bool bret = pDoc.BiBwQR.SetBarcodeArrayLength(QRStr.Length);
                     // If setting the length fails, m_Width keeps its previous value.

@@ -707,6 +707,7 @@ BMPError:
 			ActiveChild.BiBwQR.PixelSize = CType(objWriteFrm.PixelSize, Int16)
 			ActiveChild.BiBwQR.QuietZoneSize = CType(objWriteFrm.QuietZoneSize, Int16)
 			ActiveChild.BiBwQR.Orientation = CType(objWriteFrm.Rotation, Int16)
+			ActiveChild.BiBwQR.ECCLevel = CType(objWriteFrm.ErrorCorrectionLevel, Int16)
 			Dim bElement As Boolean
 
 			' The length must be set before any element. On failure, the writer is reset to

@@ -283,9 +283,10 @@ Public Class frmQRWriting
                     Dim bResult As Boolean
 
                     hDib = pView.BiDisp.hDib
-                    ' The QR object must get size, orientation and data before GetQRWidth, or the
-                    ' width would describe the previous settings.
+                    ' The QR object must get size, orientation, level and data before GetQRWidth, or
+                    ' the width would describe the previous settings.
                     pView.BiBwQR.PixelSize = PixelSize
+                    pView.BiBwQR.ECCLevel = ErrorCorrectionLevel
                     pView.BiBwQR.QuietZoneSize = QuietZoneSize
                     pView.BiBwQR.Orientation = Rotation
 
@@ -295,9 +296,7 @@ Public Class frmQRWriting
                     Dim i As System.Int32
                     Dim ch As Byte
                     For i = 0 To QRStr.Length - 1
-                        ' Val reads each character as a number string, so the element is that
-                        ' value and not the character code.
-                        ch = Val(QRStr.Chars(i))
+                        ch = Convert.ToByte(QRStr.Chars(i))
                         bResult = pView.BiBwQR.SetBarcodeArrayElementAt(i, ch)
                     Next i
 

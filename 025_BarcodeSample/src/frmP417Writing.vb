@@ -353,7 +353,7 @@ Public Class frmP417Writing
 
         'Get size of preview barcode
         Try
-            If EDTP417STRING.Text Then
+            If EDTP417STRING.Text.Length > 0 Then
                 Dim pdfWrite As MDIView = CType(pparent.ActiveMdiChild, MDIView)
                 If Not pdfWrite.IsMdiChild Then
                     m_Width = 400
@@ -378,7 +378,7 @@ Public Class frmP417Writing
                     If succeeded Then
                         Dim digit As Byte
                         For i As Integer = 0 To P417Str.Length - 1
-                            digit = CByte(Val(P417Str.Chars(i)))
+                            digit = Convert.ToByte(P417Str.Chars(i))
                             succeeded = pdfWrite.ElnoRel.SetBarcodeArrayElementAt(i, digit)
                         Next
                         m_Width = pdfWrite.ElnoRel.GetPDF417Width(hDib, rLeft, rTop)

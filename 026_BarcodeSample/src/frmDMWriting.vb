@@ -291,7 +291,7 @@ Public Class frmDMWriting
         ' Any failure while measuring falls back to a width of 400 pixels.
         Try
             Dim f1 As MDIView
-            If Me.EDTDMSTRING.Text Then
+            If Me.EDTDMSTRING.Text.Length > 0 Then
                 Dim i As Integer
                 Dim val1 As Byte
                 f1 = CType(pparent.ActiveMdiChild, MDIView)
@@ -313,10 +313,10 @@ Public Class frmDMWriting
                     Else
                         f1.BiBwDM.EnableStructuredAppend = False
                     End If
-                    bRet = True
+                    bRet = f1.BiBwDM.SetBarcodeArrayLength(DataMatrixStr.Length)
                     If (bRet) Then
                         For i = 0 To DataMatrixStr.Length - 1
-                            val1 = CByte(Val(DataMatrixStr.Chars(i)))
+                            val1 = Convert.ToByte(DataMatrixStr.Chars(i))
                             bRet = f1.BiBwDM.SetBarcodeArrayElementAt(i, val1)
                         Next i
                         m_Width = f1.BiBwDM.GetDataMatrixSize(tempDIB, rLeft, rTop)

@@ -575,9 +575,7 @@ Public Class FormBarCodeWriting
         End If
 
 
-        ' CBool takes a numeric string as True when nonzero. Text that is zero gives False, and
-        ' text CBool cannot convert (for example "123sample321") throws. Both cases end in the 400
-        ' x 100 default.
+        ' Empty text, or any failure while measuring, ends in the 400 x 100 default.
         Try
             If EDTString.Text.Length > 0 Then
                 Dim pview As MDIView = CType(pparent.ActiveMdiChild, MDIView)

@@ -8,12 +8,12 @@ Imports Xunit
 Public Class DataMatrixTests
     Inherits ProgramTest
 
-    Private Shared Function Writing(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal rotation As Integer, Optional ByVal advanced As Boolean = False) As Action(Of Form)
+    Private Shared Function Writing(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal rotation As Integer, Optional ByVal advanced As Boolean = False, Optional ByVal align As Integer = 0) As Action(Of Form)
         Return Sub(f)
                    Ui.Wait(400)   ' the dialog draws its preview 200 ms after it opens
                    Ui.Type(f, "EDTDMSTRING", text)
                    Ui.CallMethod(f, "EDTDMSTRING_Leave", Nothing, EventArgs.Empty)
-                   Ui.Field(Of ComboBox)(f, "IDC_COMBO_ALIGN").SelectedIndex = 0
+                   Ui.Field(Of ComboBox)(f, "IDC_COMBO_ALIGN").SelectedIndex = align
                    Ui.Type(f, "IDC_XOFFSET", x.ToString())
                    Ui.CallMethod(f, "IDC_XOFFSET_Leave", Nothing, EventArgs.Empty)
                    Ui.Type(f, "IDC_YOFFSET", y.ToString())
@@ -39,13 +39,13 @@ Public Class DataMatrixTests
         Dim view = NewImage(500, 400, 1, 0)
         Ui.Run(Sub() Ui.Menu(main, "DMWriting"), Writing("Hello VB", 20, 30, 2, True), AddressOf Advanced)
         Assert.True(view.GetDocument().m_bDirty)
-        Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnDMWrite"), Writing("Second", 250, 180, 0))
+        Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnDMWrite"), Writing("12345678", 50, 180, 0, align:=1))
         Dim shown As List(Of String) = Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnDMAutoDetect"), Ui.Press("OK"), Ui.Press("OK"), Ui.Press("OK"), Ui.Press("OK"))
         Assert.Contains("Barcode(s) Found : 2", shown(0))
         Dim hello As String = shown.Find(Function(m) m.Contains("Hello VB"))
         Assert.Contains("180", hello)
         Assert.Contains(": 77", hello)
-        Assert.Contains("Second", shown.Find(Function(m) m.Contains("Second")))
+        Assert.Contains("Right: 409,", shown.Find(Function(m) m.Contains("12345678")))   ' Right-Top, 50 from the edge and a quiet zone of 4 modules of 10 pixels
     End Sub
 
     <Fact>

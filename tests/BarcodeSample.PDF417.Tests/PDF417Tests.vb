@@ -8,12 +8,12 @@ Imports Xunit
 Public Class PDF417Tests
     Inherits ProgramTest
 
-    Private Shared Function Writing(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal rotation As Integer, Optional ByVal advanced As Boolean = False) As Action(Of Form)
+    Private Shared Function Writing(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal rotation As Integer, Optional ByVal advanced As Boolean = False, Optional ByVal align As Integer = 0) As Action(Of Form)
         Return Sub(f)
                    Ui.Wait(400)   ' the dialog draws its preview 200 ms after it opens
                    Ui.Type(f, "EDTP417STRING", text)
                    Ui.CallMethod(f, "EDTP417STRING_Leave", Nothing, EventArgs.Empty)
-                   Ui.Field(Of ComboBox)(f, "IDC_COMBO_ALIGN").SelectedIndex = 0
+                   Ui.Field(Of ComboBox)(f, "IDC_COMBO_ALIGN").SelectedIndex = align
                    Ui.Type(f, "IDC_XOFFSET", x.ToString())
                    Ui.CallMethod(f, "IDC_XOFFSET_Leave", Nothing, EventArgs.Empty)
                    Ui.Type(f, "IDC_YOFFSET", y.ToString())
@@ -41,13 +41,14 @@ Public Class PDF417Tests
                    Ui.Click(f, "OK")
                End Sub)
         Assert.True(view.GetDocument().m_bDirty)
-        Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnP417Write"), Writing("Second", 300, 400, 0))
+        Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnP417Write"), Writing("Second VB symbol", 50, 400, 0, align:=1))
         Dim shown As List(Of String) = Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnP417Read"), AddressOf Analyse, Ui.Press("OK"), Ui.Press("OK"), Ui.Press("OK"))
         Assert.Contains("Barcode(s) Found : 2", shown(0))
         Dim hello As String = shown.Find(Function(m) m.Contains("Hello VB PDF"))
         Assert.Contains("Detected ECC-Level : 3", hello)
         Assert.Contains("Detected Skew Angle : 180", hello)
-        Assert.NotNull(shown.Find(Function(m) m.Contains("Second")))
+        Dim second As String = shown.Find(Function(m) m.Contains("Second VB symbol"))
+        Assert.InRange(CInt(second.Split({"Right: "}, StringSplitOptions.None)(1).Split(","c)(0)), 920, 950)   ' Right-Top, 50 from the edge
     End Sub
 
     <Fact>

@@ -8,12 +8,12 @@ Imports Xunit
 Public Class QRTests
     Inherits ProgramTest
 
-    Private Shared Function Writing(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal rotation As Integer, Optional ByVal advanced As Boolean = False) As Action(Of Form)
+    Private Shared Function Writing(ByVal text As String, ByVal x As Integer, ByVal y As Integer, ByVal rotation As Integer, Optional ByVal advanced As Boolean = False, Optional ByVal align As Integer = 0) As Action(Of Form)
         Return Sub(f)
                    Ui.Wait(400)   ' the dialog draws its preview 200 ms after it opens
                    Ui.Type(f, "EDTQRSTRING", text)
                    Ui.CallMethod(f, "EDTQRSTRING_Leave", Nothing, EventArgs.Empty)
-                   Ui.Field(Of ComboBox)(f, "IDC_COMBO_ALIGN").SelectedIndex = 0
+                   Ui.Field(Of ComboBox)(f, "IDC_COMBO_ALIGN").SelectedIndex = align
                    Ui.Type(f, "IDC_XOFFSET", x.ToString())
                    Ui.CallMethod(f, "IDC_XOFFSET_Leave", Nothing, EventArgs.Empty)
                    Ui.Type(f, "IDC_YOFFSET", y.ToString())
@@ -30,7 +30,7 @@ Public Class QRTests
     <Fact>
     Public Sub WrittenSymbolsAreReadBackWithTheirSettings()
         Dim view = NewImage(600, 500, 0, 0)
-        Ui.Run(Sub() Ui.Menu(main, "QRWriting"), Writing("Hello VB QR", 20, 30, 1, True),
+        Ui.Run(Sub() Ui.Menu(main, "QRWriting"), Writing("Hello VB QR", 20, 30, 1, True, align:=1),
                Sub(f)
                    Ui.Type(f, "IDC_PIXELSIZE", "5")
                    Ui.Type(f, "IDC_QUIETZONE", "5")
@@ -38,12 +38,15 @@ Public Class QRTests
                    Ui.Click(f, "OK")
                End Sub)
         Assert.True(view.GetDocument().m_bDirty)
-        Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnQRWrite"), Writing("Second", 280, 150, 0))
+        Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnQRWrite"), Writing("Second", 20, 150, 0))
         Dim shown As List(Of String) = Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnQRAutoDetect"), Ui.Press("OK"), Ui.Press("OK"), Ui.Press("OK"), Ui.Press("OK"))
         Assert.Contains("Barcode(s) Found : 2", shown(0))
         Dim hello As String = shown.Find(Function(m) m.Contains("Hello VB QR"))
         Assert.Contains("Detected Skew Angle : 90", hello)
-        Assert.Contains("Left: 45, Top: 55", hello)   ' a quiet zone of 5 modules of 5 pixels
+        Assert.Contains("Left: 430, Top: 55", hello)   ' Right-Top: a quiet zone of 5 modules of 5 pixels, 25 modules at level H
+        Dim image As Bitmap = Dibs.Get(Display(view).hDib)
+        Dim written As ZXing.Result = New ZXing.BarcodeReader().Decode(image.Clone(New Rectangle(400, 25, 200, 190), image.PixelFormat))
+        Assert.Equal("H", written.ResultMetadata(ZXing.ResultMetadataType.ERROR_CORRECTION_LEVEL).ToString())
         Assert.NotNull(shown.Find(Function(m) m.Contains("Second")))
     End Sub
 

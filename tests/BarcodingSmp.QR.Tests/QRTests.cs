@@ -11,14 +11,14 @@ namespace BarcodingSmp.Tests
     public class QRTests : ProgramTest
     {
         /// <summary>Fills the writing dialog: text, offsets from the top left, rotation, then OK (or the button given).</summary>
-        private static Action<Form> Writing(string text, int x, int y, int rotation, bool advanced = false)
+        private static Action<Form> Writing(string text, int x, int y, int rotation, bool advanced = false, int align = 0)
         {
             return f =>
             {
                 Ui.Wait(400);   // the dialog draws its preview 200 ms after it opens
                 Ui.Type(f, "EDTQRSTRING", text);
                 Ui.Call(f, "EDTQRSTRING_Leave", null, EventArgs.Empty);
-                Ui.Field<ComboBox>(f, "IDC_COMBO_ALIGN").SelectedIndex = 0;
+                Ui.Field<ComboBox>(f, "IDC_COMBO_ALIGN").SelectedIndex = align;
                 Ui.Type(f, "IDC_XOFFSET", x.ToString());
                 Ui.Call(f, "IDC_XOFFSET_Leave", null, EventArgs.Empty);
                 Ui.Type(f, "IDC_YOFFSET", y.ToString());
@@ -35,7 +35,7 @@ namespace BarcodingSmp.Tests
         {
             MDIDocument doc = New(600, 500, 0, 0);
             int[] advanced = null;
-            Ui.Run(() => Ui.Menu(main, "menuQRWrite"), Writing("Hello QR", 20, 30, 2, true),
+            Ui.Run(() => Ui.Menu(main, "menuQRWrite"), Writing("Hello QR", 20, 30, 2, true, 1),
                 f =>
                 {
                     // The settings that the writing dialog holds are the ones shown.
@@ -52,7 +52,7 @@ namespace BarcodingSmp.Tests
             Assert.Contains("Barcode(s) Found : 2", shown[0]);
             string hello = shown.Find(m => m.Contains("Hello QR"));
             Assert.Contains("Detected Skew Angle : 180", hello);
-            Assert.Contains("Left: 52, Top: 62", hello);   // a quiet zone of 8 modules of 4 pixels
+            Assert.Contains("Left: 448, Top: 62", hello);   // Right-Top: a quiet zone of 8 modules of 4 pixels, 25 modules at level H
             Assert.NotNull(shown.Find(m => m.Contains("Second")));
         }
 
