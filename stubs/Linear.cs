@@ -403,21 +403,27 @@ namespace Stubs
             return g;
         }
 
-        /// <summary>A row as dark (true) and light pixels, split at the middle of its darkest and lightest levels.</summary>
+        /// <summary>
+        /// A row, averaged with two rows either side (which evens out the staircase edges of turned
+        /// bars), as dark (true) and light pixels, split at the middle of its darkest and lightest levels.
+        /// </summary>
         public bool[] Row(int y)
         {
-            int lo = 255, hi = 0;
+            int[] px = new int[Width];
+            int y0 = Math.Max(0, y - 2), y1 = Math.Min(Height - 1, y + 2);
             for (int x = 0; x < Width; x++)
             {
-                lo = Math.Min(lo, Px[y * Width + x]);
-                hi = Math.Max(hi, Px[y * Width + x]);
+                for (int r = y0; r <= y1; r++)
+                    px[x] += Px[r * Width + x];
+                px[x] /= y1 - y0 + 1;
             }
+            int lo = px.Min(), hi = px.Max();
             bool[] row = new bool[Width];
             if (hi - lo < 64)
                 return row;
             int t = (lo + hi) / 2;
             for (int x = 0; x < Width; x++)
-                row[x] = Px[y * Width + x] < t;
+                row[x] = px[x] < t;
             return row;
         }
     }

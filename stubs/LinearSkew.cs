@@ -1,7 +1,7 @@
 // Part of the stand-in for the Windows linear barcode component: reading at any angle, the
 // orientation of the bars, the largest empty rectangle, finding the barcodes on an image and
 // noise removal. The orientation comes from the image's gradients (the direction across the bars
-// is the one in which the grey levels change most).
+// is the one in which the grey levels change most), made exact by summing the image along the bars.
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -59,7 +59,7 @@ namespace Stubs
 
         /// <summary>
         /// Turns the area so that the direction across its bars reads left to right (both ways,
-        /// and up to 8 degrees either side), then reads it straight. GetAngle gives the turn found.
+        /// and up to 8 degrees either side), then reads it straight. GetAngle gives the direction found.
         /// </summary>
         private short ReadSkewed(long hDIB, int standard)
         {
@@ -78,7 +78,12 @@ namespace Stubs
                     int a = ((int)Math.Round(across) + delta + flip + 360) % 360;
                     Read(area.Turn(360 - a), standard, a);
                 }
-            return errCode = value.Length > 0 ? NO_ERROR : NO_BARCODE_FOUND;
+            if (value.Length == 0)
+                return errCode = NO_BARCODE_FOUND;
+            // The turn that read best may lie a step or two off the bars' direction, which is exact.
+            int bars = (int)Math.Round(across);
+            angle = ((angle - bars + 450) % 360 < 180 ? bars : bars + 180) % 360;
+            return errCode = NO_ERROR;
         }
 
         /// <summary>The angle of the bars' reading direction in the Rect* area, 0-179 degrees, through GetAngle.</summary>
@@ -103,18 +108,49 @@ namespace Stubs
         private static double Direction(Gray g, out double coherence)
         {
             double sxx = 0, syy = 0, sxy = 0;
+            int w = g.Width;
             for (int y = 1; y < g.Height - 1; y++)
-                for (int x = 1; x < g.Width - 1; x++)
+                for (int x = 1; x < w - 1; x++)
                 {
-                    double gx = g.Px[y * g.Width + x + 1] - g.Px[y * g.Width + x - 1];
-                    double gy = g.Px[(y + 1) * g.Width + x] - g.Px[(y - 1) * g.Width + x];
+                    // Sobel's 3x3 kernels.
+                    int i = y * w + x;
+                    double gx = g.Px[i - w + 1] + 2 * g.Px[i + 1] + g.Px[i + w + 1] - g.Px[i - w - 1] - 2 * g.Px[i - 1] - g.Px[i + w - 1];
+                    double gy = g.Px[i + w - 1] + 2 * g.Px[i + w] + g.Px[i + w + 1] - g.Px[i - w - 1] - 2 * g.Px[i - w] - g.Px[i - w + 1];
                     sxx += gx * gx;
                     syy += gy * gy;
                     sxy += gx * gy;
                 }
             coherence = sxx + syy == 0 ? 0 : Math.Sqrt((sxx - syy) * (sxx - syy) + 4 * sxy * sxy) / (sxx + syy);
             double a = 0.5 * Math.Atan2(2 * sxy, sxx - syy) * 180 / Math.PI;
-            return (a + 180) % 180;
+            // The gradients lean on the staircase edges of turned bars, by up to some degrees: the
+            // angle nearby at which the image, summed along the bars, varies most sharply is exact.
+            foreach (double step in new[] { 1, 0.1 })
+                a = Enumerable.Range(-12, 25).Select(k => a + k * step).OrderByDescending(t => Sharpness(g, t)).First();
+            return (a + 360) % 180;
+        }
+
+        /// <summary>
+        /// How much the image varies across lines at right angles to the direction (degrees): the
+        /// sum over those lines, a pixel wide, of the square of their sum of darkness over their length.
+        /// </summary>
+        private static double Sharpness(Gray g, double degrees)
+        {
+            double a = degrees * Math.PI / 180, c = Math.Cos(a), s = Math.Sin(a);
+            int n = g.Width + g.Height + 1;
+            double[] sum = new double[2 * n];
+            int[] count = new int[2 * n];
+            for (int y = 0; y < g.Height; y++)
+                for (int x = 0; x < g.Width; x++)
+                {
+                    int line = n + (int)Math.Floor((x + 0.5) * c + (y + 0.5) * s);
+                    sum[line] += 255 - g.Px[y * g.Width + x];
+                    count[line]++;
+                }
+            double sharpness = 0;
+            for (int line = 0; line < 2 * n; line++)
+                if (count[line] > 0)
+                    sharpness += sum[line] * sum[line] / count[line];
+            return sharpness;
         }
 
         /// <summary>The largest rectangle of the image (or Rect* area) with no dark pixel in it, on a 4-pixel grid.</summary>

@@ -93,6 +93,9 @@ Public Class LinearTests
                                                                         End Sub)
         Dim shown As List(Of String) = Ui.Run(Sub() Ui.Menu(main, "MenuBOrientation"), Ui.Press("OK"))
         Assert.Contains("Detected Angle: 90", shown(0))
+        Turn(view, -17)
+        shown = Ui.Run(Sub() Ui.Menu(main, "MenuBOrientation"), Ui.Press("OK"))
+        Assert.Contains("Detected Angle: 73", shown(0))
         shown = Ui.Run(Sub() Ui.Menu(main, "MenuBEmptyRect"), Ui.Press("OK"))
         Assert.Contains("Detected Largest Rectangle", shown(0))
         Dim image As Long = Display(view).hDib

@@ -114,6 +114,9 @@ namespace BarcodingSmp.Tests
             Ui.Run(() => Ui.Menu(main, "menuBWriting"), f => { Ui.Wait(400); Ui.Field<ComboBox>(f, "IDC_COMBO_DIRECTION").SelectedIndex = 2; Writing(0)(f); });
             List<string> shown = Ui.Run(() => Ui.Menu(main, "menuBOrientation"), Ui.Press("OK"));
             Assert.Contains("Detected Angle: 90", shown[0]);
+            Turn(doc, 17);
+            shown = Ui.Run(() => Ui.Menu(main, "menuBOrientation"), Ui.Press("OK"));
+            Assert.Contains("Detected Angle: 107", shown[0]);
 
             shown = Ui.Run(() => Ui.Menu(main, "menuBEmptyRect"), Ui.Press("OK"));
             Assert.Contains("Detected Largest Rectangle", shown[0]);
