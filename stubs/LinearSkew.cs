@@ -72,16 +72,16 @@ namespace Stubs
             if (coherence <= 0)
                 return errCode = NO_BARCODE_FOUND;
             // The turn that reads best wins: Read keeps the best score, its value and its angle.
+            int bars = (int)Math.Round(across);
             for (int delta = -8; delta <= 8; delta += 2)
                 foreach (int flip in new[] { 0, 180 })
                 {
-                    int a = ((int)Math.Round(across) + delta + flip + 360) % 360;
+                    int a = (bars + delta + flip + 360) % 360;
                     Read(area.Turn(360 - a), standard, a);
                 }
             if (value.Length == 0)
                 return errCode = NO_BARCODE_FOUND;
             // The turn that read best may lie a step or two off the bars' direction, which is exact.
-            int bars = (int)Math.Round(across);
             angle = ((angle - bars + 450) % 360 < 180 ? bars : bars + 180) % 360;
             return errCode = NO_ERROR;
         }

@@ -10,7 +10,7 @@ namespace BarcodingSmp.Tests
     /// <summary>QR > Write, Read and Remove Noise in program 008.</summary>
     public class QRTests : ProgramTest
     {
-        /// <summary>Fills the writing dialog: text, offsets from the top left, rotation, then OK (or the button given).</summary>
+        /// <summary>Fills the writing dialog: text, offsets from the corner that align names (0 top left), rotation, then OK (or the button given).</summary>
         private static Action<Form> Writing(string text, int x, int y, int rotation, bool advanced = false, int align = 0)
         {
             return f =>
