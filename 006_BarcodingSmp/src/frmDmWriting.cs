@@ -162,6 +162,7 @@ namespace BarcodingSmp
             // preview by lazy timer.
             System.Timers.Timer aTimer = new System.Timers.Timer();
             aTimer.Elapsed += new System.Timers.ElapsedEventHandler(this.OnTimedEvent);
+            aTimer.SynchronizingObject = this;
             aTimer.Interval = 200;
             aTimer.Enabled = true;
         }
@@ -637,6 +638,7 @@ namespace BarcodingSmp
 
             this.DataMatrixStr = this.EDTDMSTRING.Text;
             this.Rotation = this.IDC_COMBO_ROTATION.SelectedIndex;
+            this.SetSizeValues();
             // Compute the placement from the final width before closing, since callers read rLeft
             // through rBottom.
             this.CreateOutput();
