@@ -128,7 +128,8 @@ namespace BarcodingSmp
         //Elapsed event
         private void OnTimedEvent(object source, System.Timers.ElapsedEventArgs e)
         {
-            ShowPreView();
+            if (IsHandleCreated && !IsDisposed)
+                BeginInvoke(new MethodInvoker(ShowPreView));
             System.Timers.Timer timer1 = (System.Timers.Timer)(source);
             timer1.Stop();
         }
