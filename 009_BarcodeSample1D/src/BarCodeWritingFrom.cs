@@ -719,7 +719,6 @@ namespace BarcodeSample1D
 			// reads these fields afterwards.
 			BarcodeStr = EDTString.Text;
 			CreateOutput();
-			rRight = 0;
 			Close();
 			DialogResult = DialogResult.OK;
 		} //BTNOK_Click
