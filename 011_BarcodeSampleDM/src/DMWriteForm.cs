@@ -494,6 +494,7 @@ namespace BarcodeSampleDM
 			DataMatrixStr = EDTDMSTRING.Text;
 
 			Rotation = IDC_COMBO_ROTATION.SelectedIndex;
+			SetSizeValues();
 			// Filled before closing so the caller can read the rectangle once the dialog returns.
 			CreateOutput();
 			Close();
