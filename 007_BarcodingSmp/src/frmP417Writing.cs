@@ -588,6 +588,7 @@ namespace BarcodingSmp
 
             P417Str = EDTP417STRING.Text;
             Rotation = IDC_COMBO_ROTATION.SelectedIndex;
+            SetSizeValues();
             CreateOutput();
             rRight = 0;
             Close();

@@ -576,6 +576,8 @@ namespace BarcodingSmp
         /// </summary>
         private void ButtonOK_Click(object sender, System.EventArgs e)
         {
+            SetSizeValues();
+            ShowPreView();
             // handle conflict
             if (bConflict == true)
             {

@@ -718,6 +718,7 @@ namespace BarcodeSample1D
 			// The value and rectangle must be stored before the dialog closes, since the caller
 			// reads these fields afterwards.
 			BarcodeStr = EDTString.Text;
+			SetSizeValues();
 			CreateOutput();
 			Close();
 			DialogResult = DialogResult.OK;

@@ -744,6 +744,7 @@ namespace BarcodingSmp
 				}
 			}
 			BarcodeStr = EDTString.Text;
+			SetSizeValues();
 			CreateOutput();
 			Close();
 			DialogResult = DialogResult.OK;

@@ -610,6 +610,7 @@ namespace BarcodeSamplePDF417
 			}
 			P417Str = EDTP417STRING.Text;
 			Rotation = IDC_COMBO_ROTATION.SelectedIndex;
+			SetSizeValues();
 			CreateOutput();
 			
 			// No data can be allocated without outputing the data, so

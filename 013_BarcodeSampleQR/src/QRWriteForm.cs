@@ -523,6 +523,8 @@ namespace BarcodeSampleQR
         {
             // bConflict reflects the last preview drawn, so the preview is redrawn to show the red
             // rectangle again.
+            SetSizeValues();
+            ShowPreView();
             if (bConflict)
             {
                 MessageBox.Show("Cannot write the barcode: it is out of range!", "Barcode QR Sample", MessageBoxButtons.OK);

@@ -85,6 +85,8 @@ Public Class frmQRWriting
     End Sub
 
     Private Sub ButtonOK_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
+        SetSizeValues()
+        ShowPreView()
         ' A conflict rejects the placement and redraws, keeping the dialog open.
         If (bConflict = True) Then
             System.Windows.Forms.MessageBox.Show("Cannot write the barcode: it is out of range!", "Barcode QR Sample", System.Windows.Forms.MessageBoxButtons.OK)

@@ -116,6 +116,7 @@ Public Class frmP417Writing
             P417Str = EDTP417STRING.Text
         End If
         Rotation = IDC_COMBO_ROTATION.SelectedIndex
+        SetSizeValues()
 
         CreateOutput()
         rRight = 0

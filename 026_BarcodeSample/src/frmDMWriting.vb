@@ -120,6 +120,7 @@ Public Class frmDMWriting
         End If
         DataMatrixStr = EDTDMSTRING.Text
         Rotation = IDC_COMBO_ROTATION.SelectedIndex
+        SetSizeValues()
         CreateOutput()
 
         Me.Close()

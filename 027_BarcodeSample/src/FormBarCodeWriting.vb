@@ -226,6 +226,7 @@ Public Class FormBarCodeWriting
             End If
         End If
         BarcodeStr = EDTString.Text
+        SetSizeValues()
 
         CreateOutput()
         Me.Close()

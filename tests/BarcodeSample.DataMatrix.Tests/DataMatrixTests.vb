@@ -49,6 +49,13 @@ Public Class DataMatrixTests
     End Sub
 
     <Fact>
+    Public Sub OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        NewImage(800, 600, 2, 0)
+        WriteDefaults(Sub() Ui.Menu(main, "DMWriting"))
+        Assert.Equal(709, RightmostDark())   ' 50 pixels from the right edge, inside a quiet zone of 4 modules of 10 pixels
+    End Sub
+
+    <Fact>
     Public Sub AnImageWithoutSymbolsIsReportedAndRemoveNoiseFilters()
         Dim view = NewImage(60, 40, 2, 0)
         Dim shown As List(Of String) = Ui.Run(Sub() Ui.Menu(main, "DMReading"), Ui.Press("OK"), Ui.Press("OK"))

@@ -37,6 +37,13 @@ Public Class LinearTests
     End Sub
 
     <Fact>
+    Public Sub OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        NewImage(800, 600, 2, 0)
+        WriteDefaults(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnBarWrite"))
+        Assert.Equal(745, RightmostDark())   ' 50 pixels from the right edge, inside an empty frame of 4 pixels
+    End Sub
+
+    <Fact>
     Public Sub AutomaticReadingNamesTheStandard()
         NewImage(1300, 600, 0, 0)
         Ui.Run(Sub() Ui.Toolbar(main, "ToolBar", "BarBtnBarWrite"), Writing(2, "Hello 128"))

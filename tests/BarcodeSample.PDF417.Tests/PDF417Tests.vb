@@ -52,6 +52,13 @@ Public Class PDF417Tests
     End Sub
 
     <Fact>
+    Public Sub OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        NewImage(800, 600, 2, 0)
+        WriteDefaults(Sub() Ui.Menu(main, "P417Writing"))
+        Assert.Equal(745, RightmostDark())   ' 50 pixels from the right edge, inside a quiet zone of 2 modules of 2 pixels
+    End Sub
+
+    <Fact>
     Public Sub ReadingWithNoiseRemovalReadsThroughSpecksAndAnEmptyImageHasNone()
         Dim view = NewImage(500, 300, 2, 0)
         Ui.Run(Sub() Ui.Menu(main, "P417Writing"), Writing("Specks", 20, 30, 0))

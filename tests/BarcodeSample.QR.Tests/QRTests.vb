@@ -51,6 +51,13 @@ Public Class QRTests
     End Sub
 
     <Fact>
+    Public Sub OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        NewImage(800, 400, 2, 0)
+        WriteDefaults(Sub() Ui.Menu(main, "QRWriting"))
+        Assert.Equal(685, RightmostDark())   ' 50 pixels from the right edge, inside a quiet zone of 8 modules of 8 pixels
+    End Sub
+
+    <Fact>
     Public Sub AnImageWithoutSymbolsIsReportedAndRemoveNoiseFilters()
         Dim view = NewImage(60, 40, 2, 0)
         Dim shown As List(Of String) = Ui.Run(Sub() Ui.Menu(main, "QRReading"), Ui.Press("OK"), Ui.Press("OK"))

@@ -68,6 +68,14 @@ namespace BarcodingSmp.Tests
         }
 
         [Fact]
+        public void OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        {
+            New(800, 600, 2, 0);
+            WriteDefaults(() => Ui.Menu(main, "menuDMWrite"));
+            Assert.Equal(749, RightmostDark());   // 50 pixels from the right edge, inside no quiet zone
+        }
+
+        [Fact]
         public void AnImageWithoutSymbolsIsReportedAsSuch()
         {
             New(200, 100, 1, 0);

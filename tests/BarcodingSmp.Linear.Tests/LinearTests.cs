@@ -42,6 +42,14 @@ namespace BarcodingSmp.Tests
         }
 
         [Fact]
+        public void OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        {
+            New(800, 600, 2, 0);
+            WriteDefaults(() => Ui.Menu(main, "menuBWriting"));
+            Assert.Equal(745, RightmostDark());   // 50 pixels from the right edge, inside an empty frame of 4 pixels
+        }
+
+        [Fact]
         public void AutomaticReadingNamesTheStandardAndInvalidTextIsRefused()
         {
             New(1200, 400, 0, 0);

@@ -61,6 +61,14 @@ namespace BarcodingSmp.Tests
         }
 
         [Fact]
+        public void OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        {
+            New(800, 600, 2, 0);
+            WriteDefaults(() => Ui.Menu(main, "menuP417Write"));
+            Assert.Equal(745, RightmostDark());   // 50 pixels from the right edge, inside a quiet zone of 2 modules of 2 pixels
+        }
+
+        [Fact]
         public void ReadingWithNoiseRemovalReadsThroughSpecksAndAnEmptyImageHasNone()
         {
             MDIDocument doc = New(500, 300, 2, 0);

@@ -57,6 +57,14 @@ namespace BarcodingSmp.Tests
         }
 
         [Fact]
+        public void OKOnTheDefaultsPlacesTheSymbolByItsOwnWidth()
+        {
+            New(800, 400, 2, 0);
+            WriteDefaults(() => Ui.Menu(main, "menuQRWrite"));
+            Assert.Equal(685, RightmostDark());   // 50 pixels from the right edge, inside a quiet zone of 8 modules of 8 pixels
+        }
+
+        [Fact]
         public void OverLongTextIsRefusedAndAnEmptyImageHasNoSymbols()
         {
             New(1600, 1600, 0, 0);

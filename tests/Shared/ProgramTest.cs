@@ -1,4 +1,5 @@
 using System;
+using System.Drawing;
 using System.IO;
 using System.Windows.Forms;
 using Xunit;
@@ -42,6 +43,23 @@ namespace BarcodingSmp.Tests
                 Ui.Click(f, "OK");
             });
             return Active;
+        }
+
+        /// <summary>The column of the rightmost dark pixel in the active image.</summary>
+        protected int RightmostDark()
+        {
+            Bitmap image = Stubs.Dibs.Get(Active.BIDisp.hDib);
+            for (int x = image.Width - 1; x > 0; x--)
+                for (int y = 0; y < image.Height; y++)
+                    if (image.GetPixel(x, y).R < 128)
+                        return x;
+            return 0;
+        }
+
+        /// <summary>Opens a writing dialog and presses OK on its defaults: the sample text, Right-Top, 50 pixels in.</summary>
+        protected static void WriteDefaults(Action open)
+        {
+            Ui.Run(open, f => { Ui.Wait(400); Ui.Click(f, "OK"); });
         }
     }
 }

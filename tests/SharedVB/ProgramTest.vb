@@ -43,4 +43,23 @@ Public MustInherit Class ProgramTest
                                                 End Sub)
         Return Active
     End Function
+
+    ''' <summary>The column of the rightmost dark pixel in the active image.</summary>
+    Protected Function RightmostDark() As Integer
+        Dim image As System.Drawing.Bitmap = Stubs.Dibs.Get(Display(Active).hDib)
+        For x As Integer = image.Width - 1 To 1 Step -1
+            For y As Integer = 0 To image.Height - 1
+                If image.GetPixel(x, y).R < 128 Then Return x
+            Next
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>Opens a writing dialog and presses OK on its defaults: the sample text, Right-Top, 50 pixels in.</summary>
+    Protected Shared Sub WriteDefaults(ByVal open As Action)
+        Ui.Run(open, Sub(f)
+                         Ui.Wait(400)
+                         Ui.Click(f, "OK")
+                     End Sub)
+    End Sub
 End Class
