@@ -129,6 +129,7 @@ namespace BarcodingSmp
             // Defers the first preview by 200 ms after construction.
             System.Timers.Timer myTimer = new System.Timers.Timer();
             myTimer.Elapsed += new System.Timers.ElapsedEventHandler(OnTimedEvent);
+            myTimer.SynchronizingObject = this;
             myTimer.Interval = 200;
             myTimer.Enabled = true; 
         }

@@ -138,6 +138,7 @@ namespace BarcodingSmp
 			// at startup
 			System.Timers.Timer mTimer = new System.Timers.Timer();
 			mTimer.Elapsed += new ElapsedEventHandler(OnTimedEvent);
+			mTimer.SynchronizingObject = this;
 			mTimer.Interval=200;
 			mTimer.Enabled=true; 
 		}

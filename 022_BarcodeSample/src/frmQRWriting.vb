@@ -77,6 +77,7 @@ Public Class frmQRWriting
 
         Dim myTimer As System.Timers.Timer = New System.Timers.Timer
         AddHandler myTimer.Elapsed, AddressOf OnTimedEvent
+        myTimer.SynchronizingObject = Me
 
         ' A delay of 200 ms; see OnTimedEvent.
         myTimer.Interval = 200

@@ -86,6 +86,7 @@ Public Class frmP417Writing
         ' 200 ms later.
         Dim aTimer As New System.Timers.Timer
         AddHandler aTimer.Elapsed, AddressOf OnTimedEvent
+        aTimer.SynchronizingObject = Me
         aTimer.Interval = 200
         aTimer.Enabled = True
     End Sub

@@ -92,6 +92,7 @@ Public Class frmDMWriting
 
         ' Hook up the Elapsed event for the timer.
         AddHandler aTimer.Elapsed, AddressOf OnTimedEvent
+        aTimer.SynchronizingObject = Me
 
         ' Set the Interval to 200 milliseconds.
         aTimer.Interval = 200

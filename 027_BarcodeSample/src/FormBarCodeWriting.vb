@@ -128,6 +128,7 @@ Public Class FormBarCodeWriting
         Dim aTimer As New System.Timers.Timer()
         ' Tell the timer what to do when it elapses
         AddHandler aTimer.Elapsed, AddressOf OnTimedEvent
+        aTimer.SynchronizingObject = Me
         aTimer.Interval = 200
         aTimer.Enabled = True
 
