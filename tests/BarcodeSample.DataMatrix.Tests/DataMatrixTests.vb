@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Stubs
 Imports Xunit
 
-''' <summary>Data Matrix writing, reading and noise removal in program 026.</summary>
+''' <summary>Data Matrix writing, reading and noise removal in BarcodeSample.DataMatrix.</summary>
 Public Class DataMatrixTests
     Inherits ProgramTest
 

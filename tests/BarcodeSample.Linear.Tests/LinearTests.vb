@@ -4,7 +4,7 @@ Imports Stubs
 Imports System.Windows.Forms
 Imports Xunit
 
-''' <summary>Writing and straight reading of linear barcodes in program 027.</summary>
+''' <summary>Writing and straight reading of linear barcodes in BarcodeSample.Linear.</summary>
 Public Class LinearTests
     Inherits ProgramTest
 

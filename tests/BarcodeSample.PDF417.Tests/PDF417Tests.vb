@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Stubs
 Imports Xunit
 
-''' <summary>PDF417 writing, reading and reading with noise removal in program 025.</summary>
+''' <summary>PDF417 writing, reading and reading with noise removal in BarcodeSample.PDF417.</summary>
 Public Class PDF417Tests
     Inherits ProgramTest
 

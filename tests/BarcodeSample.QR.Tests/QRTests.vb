@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports Stubs
 Imports Xunit
 
-''' <summary>QR writing, reading and noise removal in program 022.</summary>
+''' <summary>QR writing, reading and noise removal in BarcodeSample.QR.</summary>
 Public Class QRTests
     Inherits ProgramTest
 

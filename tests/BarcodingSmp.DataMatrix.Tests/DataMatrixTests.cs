@@ -7,7 +7,7 @@ using Xunit;
 
 namespace BarcodingSmp.Tests
 {
-    /// <summary>Data Matrix > Write, Read and Remove Noise in program 006.</summary>
+    /// <summary>Data Matrix > Write, Read and Remove Noise in BarcodingSmp.DataMatrix.</summary>
     public class DataMatrixTests : ProgramTest
     {
         /// <summary>Fills the writing dialog: text, offsets from the top left, rotation; then the optional Advanced dialog's answer.</summary>

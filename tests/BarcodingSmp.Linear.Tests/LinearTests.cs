@@ -7,7 +7,7 @@ using Xunit;
 
 namespace BarcodingSmp.Tests
 {
-    /// <summary>Write 1 BarCode and Read 1 BarCode in program 010.</summary>
+    /// <summary>Write 1 BarCode and Read 1 BarCode in BarcodingSmp.Linear.</summary>
     public class LinearTests : ProgramTest
     {
         private static readonly string[] readMenus = { "Codabar", "Code11", "Code128", "Code39", "EAN8", "EAN13", "Industrial", "Interleaved", "Matrix", "Plessey", "UPCA", "UPCE" };

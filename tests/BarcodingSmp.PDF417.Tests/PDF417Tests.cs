@@ -7,7 +7,7 @@ using Xunit;
 
 namespace BarcodingSmp.Tests
 {
-    /// <summary>PDF-417 > Write, Read and Read with Removing Noise in program 007.</summary>
+    /// <summary>PDF-417 > Write, Read and Read with Removing Noise in BarcodingSmp.PDF417.</summary>
     public class PDF417Tests : ProgramTest
     {
         private static Action<Form> Writing(string text, int x, int y, int rotation, bool advanced = false)

@@ -7,7 +7,7 @@ using Xunit;
 
 namespace BarcodingSmp.Tests
 {
-    /// <summary>QR > Write, Read and Remove Noise in program 008.</summary>
+    /// <summary>QR > Write, Read and Remove Noise in BarcodingSmp.QR.</summary>
     public class QRTests : ProgramTest
     {
         /// <summary>Fills the writing dialog: text, offsets from the corner that align names (0 top left), rotation, then OK (or the button given).</summary>
