@@ -81,16 +81,16 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
                 // Advise runs before the helper is recorded. If it throws, the helper is never
                 // added, and the list still matches the live advisories.
-                this.m_ConnectionPoint.Advise(obj1, out num);
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
                 // Only this cookie can later Unadvise this helper, so it is stored on the helper
                 // itself.
-                obj1.m_dwCookie = num;
-                obj1.m_ClickDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_ClickDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -114,24 +114,24 @@ namespace BIDISPLib
                 {
                     // The count is taken before any removal, so it is one too high once RemoveAt
                     // runs. The loop must therefore end right after a removal.
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
                         // Helpers for other events have a null Click delegate and are skipped.
                         // Delegate.Equals compares target and method, so a separately created but
                         // equal delegate still matches.
-                        if (obj1.m_ClickDelegate != null && obj1.m_ClickDelegate.Equals(handler))
+                        if (sinkHelper.m_ClickDelegate != null && sinkHelper.m_ClickDelegate.Equals(handler))
                         {
                             // The helper leaves the list before Unadvise. If Unadvise throws, the
                             // helper is already gone and is never tried again.
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            // Because the count was taken before removal, num <= 1 means the list
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            // Because the count was taken before removal, count <= 1 means the list
                             // is now empty. Example: with helpers [Click, KeyDown], removing Click
-                            // sees num = 2 and keeps the connection. Later, removing KeyDown sees
-                            // num = 1 and disconnects.
-                            if (num <= 1)
+                            // sees count = 2 and keeps the connection. Later, removing KeyDown sees
+                            // count = 1 and disconnects.
+                            if (count <= 1)
                             {
                                 // This drops this wrapper's reference to the connection point.
                                 // Both fields return to null so the next add runs Init again.
@@ -140,7 +140,7 @@ namespace BIDISPLib
                                 this.m_aEventSinkHelpers = null;
                             }
                             // Stop at one match, because the entries after i have shifted down and
-                            // num is stale.
+                            // count is stale.
                             break;
                         }
                     }
@@ -165,13 +165,13 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
                 // Advise comes before the list update, so a failed advise leaves no orphan helper.
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_DblClickDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_DblClickDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -190,15 +190,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_DblClickDelegate != null && obj1.m_DblClickDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_DblClickDelegate != null && sinkHelper.m_DblClickDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -227,12 +227,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_KeyDownDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_KeyDownDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -251,15 +251,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_KeyDownDelegate != null && obj1.m_KeyDownDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_KeyDownDelegate != null && sinkHelper.m_KeyDownDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -288,12 +288,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_KeyPressDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_KeyPressDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -312,15 +312,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_KeyPressDelegate != null && obj1.m_KeyPressDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_KeyPressDelegate != null && sinkHelper.m_KeyPressDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -349,12 +349,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_KeyUpDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_KeyUpDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -373,15 +373,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_KeyUpDelegate != null && obj1.m_KeyUpDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_KeyUpDelegate != null && sinkHelper.m_KeyUpDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -410,12 +410,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_MouseDownDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_MouseDownDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -433,15 +433,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_MouseDownDelegate != null && obj1.m_MouseDownDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_MouseDownDelegate != null && sinkHelper.m_MouseDownDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -470,12 +470,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_MouseMoveDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_MouseMoveDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -493,15 +493,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_MouseMoveDelegate != null && obj1.m_MouseMoveDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_MouseMoveDelegate != null && sinkHelper.m_MouseMoveDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -530,12 +530,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_MouseUpDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_MouseUpDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -553,15 +553,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_MouseUpDelegate != null && obj1.m_MouseUpDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_MouseUpDelegate != null && sinkHelper.m_MouseUpDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -590,12 +590,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_ChangeDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_ChangeDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -613,15 +613,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_ChangeDelegate != null && obj1.m_ChangeDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_ChangeDelegate != null && sinkHelper.m_ChangeDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -650,12 +650,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_ResizeDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_ResizeDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -673,15 +673,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_ResizeDelegate != null && obj1.m_ResizeDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_ResizeDelegate != null && sinkHelper.m_ResizeDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -710,12 +710,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_ErrorDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_ErrorDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -733,15 +733,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_ErrorDelegate != null && obj1.m_ErrorDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_ErrorDelegate != null && sinkHelper.m_ErrorDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -770,12 +770,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_HScrollDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_HScrollDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -793,15 +793,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_HScrollDelegate != null && obj1.m_HScrollDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_HScrollDelegate != null && sinkHelper.m_HScrollDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -830,12 +830,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_VScrollDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_VScrollDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -853,15 +853,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_VScrollDelegate != null && obj1.m_VScrollDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_VScrollDelegate != null && sinkHelper.m_VScrollDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -890,12 +890,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_PaintDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_PaintDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -913,15 +913,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_PaintDelegate != null && obj1.m_PaintDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_PaintDelegate != null && sinkHelper.m_PaintDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -950,12 +950,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_CuttingDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_CuttingDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -973,15 +973,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_CuttingDelegate != null && obj1.m_CuttingDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_CuttingDelegate != null && sinkHelper.m_CuttingDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -1010,12 +1010,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_CropDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_CropDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -1033,15 +1033,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_CropDelegate != null && obj1.m_CropDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_CropDelegate != null && sinkHelper.m_CropDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -1070,12 +1070,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_NoCutDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_NoCutDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -1093,15 +1093,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_NoCutDelegate != null && obj1.m_NoCutDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_NoCutDelegate != null && sinkHelper.m_NoCutDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -1130,12 +1130,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_SelectImgAreaDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_SelectImgAreaDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -1153,15 +1153,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_SelectImgAreaDelegate != null && obj1.m_SelectImgAreaDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_SelectImgAreaDelegate != null && sinkHelper.m_SelectImgAreaDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -1190,12 +1190,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_SelectClientAreaDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_SelectClientAreaDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -1213,15 +1213,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_SelectClientAreaDelegate != null && obj1.m_SelectClientAreaDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_SelectClientAreaDelegate != null && sinkHelper.m_SelectClientAreaDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
@@ -1250,12 +1250,12 @@ namespace BIDISPLib
                 {
                     this.Init();
                 }
-                _DBIDispEvents_SinkHelper obj1 = new _DBIDispEvents_SinkHelper();
-                int num = 0;
-                this.m_ConnectionPoint.Advise(obj1, out num);
-                obj1.m_dwCookie = num;
-                obj1.m_ZoomWithMouseDoneDelegate = handler;
-                this.m_aEventSinkHelpers.Add(obj1);
+                _DBIDispEvents_SinkHelper sinkHelper = new _DBIDispEvents_SinkHelper();
+                int cookie = 0;
+                this.m_ConnectionPoint.Advise(sinkHelper, out cookie);
+                sinkHelper.m_dwCookie = cookie;
+                sinkHelper.m_ZoomWithMouseDoneDelegate = handler;
+                this.m_aEventSinkHelpers.Add(sinkHelper);
             }
             finally
             {
@@ -1273,15 +1273,15 @@ namespace BIDISPLib
             {
                 if (this.m_aEventSinkHelpers != null)
                 {
-                    int num = this.m_aEventSinkHelpers.Count;
-                    for (int i = 0; i < num; i++)
+                    int count = this.m_aEventSinkHelpers.Count;
+                    for (int i = 0; i < count; i++)
                     {
-                        _DBIDispEvents_SinkHelper obj1 = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
-                        if (obj1.m_ZoomWithMouseDoneDelegate != null && obj1.m_ZoomWithMouseDoneDelegate.Equals(handler))
+                        _DBIDispEvents_SinkHelper sinkHelper = (_DBIDispEvents_SinkHelper)this.m_aEventSinkHelpers[i];
+                        if (sinkHelper.m_ZoomWithMouseDoneDelegate != null && sinkHelper.m_ZoomWithMouseDoneDelegate.Equals(handler))
                         {
                             this.m_aEventSinkHelpers.RemoveAt(i);
-                            this.m_ConnectionPoint.Unadvise(obj1.m_dwCookie);
-                            if (num <= 1)
+                            this.m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
+                            if (count <= 1)
                             {
                                 Marshal.ReleaseComObject(this.m_ConnectionPoint);
                                 this.m_ConnectionPoint = null;
