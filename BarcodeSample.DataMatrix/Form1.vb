@@ -520,7 +520,7 @@ L1:
                 For ini = 0 To DataMatrixNum - 1
                     Dim ArrayLength As Integer
                     Dim myOK As Boolean
-                    Dim num2 As Long
+                    Dim decodedLength As Long
 
                     ' Initialize before processing every barcode
                     ArrayLength = 0
@@ -564,9 +564,9 @@ L1:
                         dmStr = ""
 
                         ' Get the length of returned string
-                        num2 = pDlg.BiBrDM.GetBarcodeArrayLength
+                        decodedLength = pDlg.BiBrDM.GetBarcodeArrayLength
                         ' Reconstruct the found string
-                        For myIni As Short = 0 To CType(num2 - 1, Short)
+                        For myIni As Short = 0 To CType(decodedLength - 1, Short)
                             dmStr = dmStr & Convert.ToChar(pDlg.BiBrDM.GetBarcodeArrayElementA(myIni))
                         Next
                         ' Right and Bottom are inclusive, e.g. left 100 with width 50 gives a

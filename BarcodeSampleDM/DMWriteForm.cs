@@ -636,28 +636,28 @@ namespace BarcodeSampleDM
 			// pixels.
 			if(pparent != null && EDTDMSTRING.TextLength > 0) {
 				DataMatrixStr = EDTDMSTRING.Text;
-				MDIView k = (MDIView) pparent.ActiveMdiChild;
-				if(k == null) m_Width = 400;
+				MDIView view = (MDIView) pparent.ActiveMdiChild;
+				if(view == null) m_Width = 400;
 				else {
-					long hBitmap = k.BiDisp.hDib ;
-					k.BiBwDM.CellSize = (short) PixelSize;
-					k.BiBwDM.QuietZoneSize = (short) QuietZoneSize;
-					k.BiBwDM.Orientation = (short) Rotation;
+					long hBitmap = view.BiDisp.hDib ;
+					view.BiBwDM.CellSize = (short) PixelSize;
+					view.BiBwDM.QuietZoneSize = (short) QuietZoneSize;
+					view.BiBwDM.Orientation = (short) Rotation;
 					// A DMIndex above zero switches on structured append; zero turns it off.
 					if(DMIndex > 0) {
-						k.BiBwDM.EnableStructuredAppend = true;
-						k.BiBwDM.DMIndex = (short) DMIndex;
-						k.BiBwDM.DMTotalNum = (short) DMTotalNum;
-						k.BiBwDM.FileID = (int) FileID;
-					} else k.BiBwDM.EnableStructuredAppend = false;
-					k.BiBwDM.SetBarcodeArrayLength(DataMatrixStr.Length);
+						view.BiBwDM.EnableStructuredAppend = true;
+						view.BiBwDM.DMIndex = (short) DMIndex;
+						view.BiBwDM.DMTotalNum = (short) DMTotalNum;
+						view.BiBwDM.FileID = (int) FileID;
+					} else view.BiBwDM.EnableStructuredAppend = false;
+					view.BiBwDM.SetBarcodeArrayLength(DataMatrixStr.Length);
 					for(int i=0;i<DataMatrixStr.Length;i++) {
 						// Only the low byte of each character is passed, as a signed value.
 						sbyte  tempChar = (sbyte)DataMatrixStr[i];
-						bool  SetBarcodeArrayElementAt = k.BiBwDM.SetBarcodeArrayElementAt(i, (short)tempChar);
+						bool  SetBarcodeArrayElementAt = view.BiBwDM.SetBarcodeArrayElementAt(i, (short)tempChar);
 					}
 					// rLeft and rTop come from the last CreateOutput call.
-					m_Width = k.BiBwDM.GetDataMatrixSize(hBitmap,(short)rLeft,(short)rTop);
+					m_Width = view.BiBwDM.GetDataMatrixSize(hBitmap,(short)rLeft,(short)rTop);
 				}
 			} else m_Width = 400;
 			// Pixels are shown in the chosen unit and rounded. At 96 DPI, 400 pixels shows as 106
