@@ -654,7 +654,7 @@ namespace BarcodeSampleDM
 					for(int i=0;i<DataMatrixStr.Length;i++) {
 						// Only the low byte of each character is passed, as a signed value.
 						sbyte  tempChar = (sbyte)DataMatrixStr[i];
-						bool  SetBarcodeArrayElementAt = view.BiBwDM.SetBarcodeArrayElementAt(i, (short)tempChar);
+						view.BiBwDM.SetBarcodeArrayElementAt(i, (short)tempChar);
 					}
 					// rLeft and rTop come from the last CreateOutput call.
 					m_Width = view.BiBwDM.GetDataMatrixSize(hBitmap,(short)rLeft,(short)rTop);
