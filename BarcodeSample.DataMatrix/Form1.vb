@@ -293,7 +293,7 @@ L1:
                 SaveImageAs()
                 Exit Sub
 
-            Case 1  'TIFF image
+            Case FORMAT_TIF  'TIFF image
                 If (MessageBox.Show("The original Tiff file will be lost." + vbCrLf + _
                                 "Continue saving?", "Barcode Sample", MessageBoxButtons.YesNo) = System.Windows.Forms.DialogResult.No) Then
                     Exit Sub
@@ -321,7 +321,7 @@ L1:
                 objBiTiff.SaveDIBInTiffFormat(fileName, hDib, iCompression, False)
                 objBiTiff = Nothing
 
-            Case 2  'BMP image
+            Case FORMAT_BMP  'BMP image
                 'Simply save the image
                 objBiDisp = CreateObject("BIDIB.BIDIBCtrl.1")
                 objBiDisp.SaveDIB(fileName, hDib)
@@ -357,7 +357,7 @@ L1:
             ' FilterIndex is 1-based, so 1 is TIFF and 2 is BMP, matching FORMAT_TIF and
             ' FORMAT_BMP.
             Select Case dlg.FilterIndex
-                Case 1     ' TIFF image format
+                Case FORMAT_TIF     ' TIFF image format
                     ' Check if user really wants to overwrite the image
                     If File.Exists(dlg.FileName) Then
                         If (MessageBox.Show("Tiff file already exists. Do you want to append the image?", _
@@ -385,7 +385,7 @@ L1:
                     objBiTiff.SaveDIBInTiffFormat(dlg.FileName, hDib, iCompression, False)
                     objBiTiff = Nothing
 
-                Case 2     ' BMP image format
+                Case FORMAT_BMP     ' BMP image format
                     ' Check if user really wants to overwrite the image
                     If File.Exists(dlg.FileName) Then
                         If (MessageBox.Show("Bitmap file already exists. Do you want to overwrite the image?", _

@@ -133,19 +133,19 @@ Public Class Form1
         Dim objLoad As Object
 
         iHdib = 0
-        If iFilterIndex > 2 Then
+        If iFilterIndex > FORMAT_BMP Then
             iFilterIndex = SearchFileFormat(fileName)
         End If
 
         Select Case iFilterIndex
 
-            Case 1  'TIFF Format
+            Case FORMAT_TIF  'TIFF Format
                 ' Late-bound COM controls are created per call and released right after the load.
                 objLoad = CreateObject("BITIFF.BITiffCtrl.1")
                 iHdib = objLoad.LoadTiffIntoDIB(fileName, nImage, False)
                 objLoad = Nothing
 
-            Case 2 'Bitmap
+            Case FORMAT_BMP 'Bitmap
                 objLoad = CreateObject("BIDIB.BIDIBCtrl.1")
                 iHdib = objLoad.LoadDIBFromFile(fileName)
                 objLoad = Nothing
@@ -173,9 +173,9 @@ Public Class Form1
 
         Select Case sExt
             Case ".TIF"
-                iImageFormat = 1
+                iImageFormat = FORMAT_TIF
             Case ".BMP"
-                iImageFormat = 2
+                iImageFormat = FORMAT_BMP
         End Select
 
         Return iImageFormat
@@ -435,7 +435,7 @@ Public Class Form1
 
             m_bLoaded = False
             ' Forces the bitmap loader whatever the extension says.
-            iFilterIndex = 2
+            iFilterIndex = FORMAT_BMP
             iHdib = LoadImage(sFile, "0", iFilterIndex)
 
             If iHdib > 0 Then

@@ -135,7 +135,7 @@ Public Class Form1
         ' Indexes 3 and 4 are the combined filters. The format is worked out from the extension
         ' and written back through the ByRef parameter, so the caller stores 0, 1 or 2 as the
         ' document format.
-        If (iFilterIndex > 2) Then
+        If (iFilterIndex > FORMAT_BMP) Then
             'Search the type of file :
             iFilterIndex = SearchFileFormat(fileName)
         End If
@@ -213,9 +213,9 @@ L1:
         FileFormat = 0
         Select Case szExtension
             Case ".TIF"
-                FileFormat = 1
+                FileFormat = FORMAT_TIF
             Case ".BMP"
-                FileFormat = 2
+                FileFormat = FORMAT_BMP
         End Select
         Return FileFormat
 
@@ -393,7 +393,7 @@ L1:
         DlgResult = Dlg.ShowDialog()
         If (DlgResult = DialogResult.OK) Then
             Select Case Dlg.FilterIndex
-                Case 1
+                Case FORMAT_TIF
                     If System.IO.File.Exists(Dlg.FileName) Then
                         If MessageBox.Show("Tiff file already exists. Do you want to append the image?", "Barcode Sample", MessageBoxButtons.YesNo) = DialogResult.No Then
                             Exit Sub
@@ -417,7 +417,7 @@ L1:
                     BiTiff = Nothing
 
 
-                Case 2
+                Case FORMAT_BMP
                     If System.IO.File.Exists(Dlg.FileName) Then
                         If MessageBox.Show("Bitmap file already exists. Do you want to overwrite the image?", "Barcode Sample", MessageBoxButtons.YesNo) = DialogResult.No Then
                             Exit Sub

@@ -130,7 +130,7 @@ Public Class Form1
 
 		' use the .TIF extension to invoke the Tiff Ocx
 
-		If (iFilterIndex > 2) Then
+		If (iFilterIndex > FORMAT_BMP) Then
 			iFilterIndex = SearchFileFormat(fileName)
 		End If
 

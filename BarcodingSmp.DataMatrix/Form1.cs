@@ -613,7 +613,7 @@ namespace BarcodingSmp
 			// FilterIndex is 1-based and matches FORMAT_TIF and FORMAT_BMP. Indexes 3 (all images)
 			// and 4 (all files) fall back to the file extension, and the resolved format is
 			// written back through the ref parameter.
-			if(iFilterIndex > 2)  //All Images selected
+			if(iFilterIndex > FORMAT_BMP)  //All Images selected
 			{
 				iFilterIndex = SearchFileFormat(fileName);
 			}
@@ -675,7 +675,7 @@ namespace BarcodingSmp
 				case 0: //unsaved new bitmap
 					SaveImageAs();
 					return;
-				case 1:	//TIFF
+				case FORMAT_TIF:	//TIFF
 					System.Windows.Forms.DialogResult result;	
 					result = System.Windows.Forms.MessageBox.Show("The original Tiff file will be lost.\nContinue saving?", "Barcode Sample", 
 						System.Windows.Forms.MessageBoxButtons.YesNo);
@@ -701,7 +701,7 @@ namespace BarcodingSmp
 					}
 					BITiff.SaveDIBInTiffFormat(szFileName, hDib, iBps, false);
 					break;
-				case 2:	//bitmap
+				case FORMAT_BMP:	//bitmap
 					BiDIB.SaveDIB(szFileName, hDib);
 					break;
 			}
@@ -733,7 +733,7 @@ namespace BarcodingSmp
 
 				switch(nFilterIndex)
 				{
-					case 1: //Tiff
+					case FORMAT_TIF: //Tiff
 						if(System.IO.File.Exists(oFile.FileName))
 						{
 							result = System.Windows.Forms.MessageBox.Show("Tiff file already exists. Do you want to append the image?", "Barcode Sample", 
@@ -755,7 +755,7 @@ namespace BarcodingSmp
 						}
 						BITiff.SaveDIBInTiffFormat(oFile.FileName, hDib, iBps, false);
 						break;
-					case 2:	//Bmp
+					case FORMAT_BMP:	//Bmp
 						if(System.IO.File.Exists(oFile.FileName))
 						{
 							result = System.Windows.Forms.MessageBox.Show("Bitmap file already exists. Do you want to overwrite the image?", "Barcode Sample", 

@@ -1245,8 +1245,7 @@ namespace BarcodingSmp
 
 					pDoc.m_szFileName = szBarImage;
 					pDoc.m_bDirty = false;
-					// Same value as FORMAT_TIF, so Save writes back as TIFF.
-					pDoc.m_iImageFormat = 1;
+					pDoc.m_iImageFormat = FORMAT_TIF;
 					pDoc.CurrentView.WindowState = FormWindowState.Maximized;
 
 					Refresh();

@@ -611,7 +611,7 @@ namespace BarcodingSmp
 					SaveImageAs();
 					return;
 
-				case 1: //TIFF
+				case FORMAT_TIF: //TIFF
 					//Warn- original file is getting deleted
 					if (MessageBox.Show("The original Tiff file will be lost.\nContinue saving?", "Barcode Sample", MessageBoxButtons.YesNo)== DialogResult.No)
 						return;
@@ -635,7 +635,7 @@ namespace BarcodingSmp
 					this.BiTiff.SaveDIBInTiffFormat(fileName, hDib, sCompression, false);
 					break;
 				
-				case 2: //BMP
+				case FORMAT_BMP: //BMP
 					this.BiDIB.SaveDIB(fileName, hDib);
 					break;
 			}

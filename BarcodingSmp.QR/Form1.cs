@@ -616,11 +616,11 @@ namespace BarcodingSmp
 			// value other than 1 or 2 leaves hDib at 0, which callers treat as a load failure.
 			switch(iFilterIndex)
 			{
-				case 1:
+				case FORMAT_TIF:
 					// TIFF file
 					hDib = BITiff.LoadTiffIntoDIB( fileName, (short)nImage, false );				
 					break;
-				case 2:
+				case FORMAT_BMP:
 					// BITMAP file
 					hDib = BiDIB.LoadDIBFromFile( fileName ); 
 					break;
@@ -678,7 +678,7 @@ namespace BarcodingSmp
 				case 0:		//NEW				
 					this.SaveImageAs();
 					return;
-				case 1:		//TIFF
+				case FORMAT_TIF:		//TIFF
 					DialogResult result = MessageBox.Show("The original Tiff file will be lost.\nContinue saving?", "Barcode Sample", MessageBoxButtons.YesNo);
 					
 					if( result == DialogResult.No )
@@ -704,7 +704,7 @@ namespace BarcodingSmp
 
 					BITiff.SaveDIBInTiffFormat( szFileName, hDib, iCompression, false );
 					break;
-				case 2:		//BMP
+				case FORMAT_BMP:		//BMP
 					BiDIB.SaveDIB( szFileName, hDib );
 					break;
 			}
@@ -732,7 +732,7 @@ namespace BarcodingSmp
 				int iFilter = dlg.FilterIndex;
 				switch( iFilter )
 				{
-					case 1: //TIF
+					case FORMAT_TIF: //TIF
 						if( File.Exists( dlg.FileName ) )
 						{
 							result = MessageBox.Show("Tiff file already exists. Do you want to append the image?", "Barcode Sample", MessageBoxButtons.YesNo);
@@ -756,7 +756,7 @@ namespace BarcodingSmp
 
 						BITiff.SaveDIBInTiffFormat( dlg.FileName, hDib, iCompression, false );
 						break;
-					case 2: //BMP
+					case FORMAT_BMP: //BMP
 						if( File.Exists( dlg.FileName ) )
 						{
 							result = MessageBox.Show("Bitmap file already exists. Do you want to overwrite the image?", "Barcode Sample", MessageBoxButtons.YesNo);
