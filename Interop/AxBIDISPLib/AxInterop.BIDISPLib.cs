@@ -174,7 +174,7 @@ namespace AxBIDISPLib
                 if (((this.ocx != null) 
                             && this.PropsValid()))
                 {
-                    return ((System.Drawing.Font)(GetFontFromIFont(this.ocx.Font)));
+                    return GetFontFromIFont(this.ocx.Font);
                 }
                 return base.Font;
             }
@@ -562,7 +562,7 @@ namespace AxBIDISPLib
                 {
                     throw new AxHost.InvalidActiveXStateException("Picture", AxHost.ActiveXInvokeKind.PropertyGet);
                 }
-                return ((System.Drawing.Image)(AxHost.GetPictureFromIPicture(this.ocx.Picture)));
+                return AxHost.GetPictureFromIPicture(this.ocx.Picture);
             }
             set
             {

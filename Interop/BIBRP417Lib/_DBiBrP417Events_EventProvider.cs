@@ -36,7 +36,7 @@ namespace BIBRP417Lib
       // Throws if the server has no connection point for this interface, leaving the fields below
       // unset.
       m_ConnectionPointContainer.FindConnectionPoint(ref srcItf, out pConnectionPoint);
-      m_ConnectionPoint = (IConnectionPoint)pConnectionPoint;
+      m_ConnectionPoint = pConnectionPoint;
       // Created only after the connection point is found, so a failed lookup leaves the list null.
       m_aEventSinkHelpers = new ArrayList();
     }

@@ -38,7 +38,7 @@ namespace BIBRW1DLib
             global::System.Guid riid = new global::System.Guid(new byte[]{
                         64, 162, 31, 53, 197, 190, 57, 67, 178, 105, 181, 133, 36, 232, 120, 59});
             m_ConnectionPointContainer.FindConnectionPoint(ref riid, out pCP);
-            m_ConnectionPoint = (global::System.Runtime.InteropServices.ComTypes.IConnectionPoint)pCP;
+            m_ConnectionPoint = pCP;
             m_aEventSinkHelpers = new global::System.Collections.ArrayList();
         }
 

@@ -10,7 +10,7 @@ namespace BIBRW1DLib {
     /// PreserveSig on each member means return values come back exactly as declared; failures are
     /// read through return codes and GetErrCode, not caught as exceptions.
     /// </summary>
-    [TypeLibType(((short)(4112)))]
+    [TypeLibType(4112)]
     [Guid("023F39C5-3254-4740-B791-320F5AB5E024")]
     [ComImport()]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]

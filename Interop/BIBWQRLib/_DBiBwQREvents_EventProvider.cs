@@ -21,7 +21,7 @@ namespace BIBWQRLib
              });
             // A failing HRESULT surfaces as a COMException.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref __uuidof, out pOutCPoint);
-            this.m_ConnectionPoint = (IConnectionPoint)pOutCPoint;
+            this.m_ConnectionPoint = pOutCPoint;
             this.m_aEventSinkHelpers = new ArrayList();
         }
 

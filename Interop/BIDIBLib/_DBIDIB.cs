@@ -10,7 +10,7 @@ namespace BIDIBLib
     /// </summary>
     [global::System.Runtime.InteropServices.ComImportAttribute()]
     [global::System.Runtime.InteropServices.GuidAttribute("10734894-F2CC-4F8B-A985-D4718901EE4A")]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4112)))]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute(4112)]
     [global::System.Runtime.InteropServices.InterfaceTypeAttribute(global::System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DBIDIB
     {

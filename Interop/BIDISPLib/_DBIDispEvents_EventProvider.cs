@@ -60,7 +60,7 @@ namespace BIDISPLib
             // it. If the container has no such connection point, the call throws here. Both fields
             // then stay null, so the next subscription retries the lookup.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref gUID, out ppCP);
-            this.m_ConnectionPoint = (IConnectionPoint)ppCP;
+            this.m_ConnectionPoint = ppCP;
             // The list is created only after the lookup succeeds, so a failed lookup never leaves
             // a list without a connection point.
             this.m_aEventSinkHelpers = new ArrayList();

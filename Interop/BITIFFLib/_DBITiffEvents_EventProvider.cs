@@ -31,7 +31,7 @@ namespace BITIFFLib
 			// Identifies the event interface whose connection point the component is asked for.
 			System.Guid	EventsGuid	= new System.Guid(0x4D046FCB, 0x85AB, 0x4D9E, 0x80, 0x89, 0x4B, 0x30, 0x3F, 0x0D, 0x66, 0x56);
 			m_ConnectionPointContainer.FindConnectionPoint(ref EventsGuid, out pCP);
-			m_ConnectionPoint		= (System.Runtime.InteropServices.ComTypes.IConnectionPoint)pCP;
+			m_ConnectionPoint		= pCP;
 			// The sink list is created together with the connection point, and both are nulled
 			// together when the last sink is removed.
 			m_aEventSinkHelpers		= new System.Collections.ArrayList();

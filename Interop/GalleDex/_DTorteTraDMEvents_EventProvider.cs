@@ -39,7 +39,7 @@ namespace GalleDex
             // leaving the sink list unset.
             m_ConnectionPointContainer.FindConnectionPoint
             (ref guid, out pCP);
-            this.m_ConnectionPoint = (ComTypes.IConnectionPoint)pCP;
+            this.m_ConnectionPoint = pCP;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
