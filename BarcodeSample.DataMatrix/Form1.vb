@@ -557,8 +557,8 @@ L1:
                             dmIndexStr = "Structured Append Info : Not Available"
                         Else
                             dmIndexStr = "Structured Append Info : Available" + vbCrLf + _
-                            "Data Matrix Index : " & CType(pDlg.BiBrDM.DMIndex, Integer) & vbCrLf + _
-                            "Total Number of Matrices : " & CType(pDlg.BiBrDM.DMTotalNum, Integer) & vbCrLf + _
+                            "Data Matrix Index : " & pDlg.BiBrDM.DMIndex & vbCrLf + _
+                            "Total Number of Matrices : " & pDlg.BiBrDM.DMTotalNum & vbCrLf + _
                             "Chain (File) ID : " & (pDlg.BiBrDM.FileID)
                         End If
                         dmStr = ""
@@ -566,7 +566,7 @@ L1:
                         ' Get the length of returned string
                         decodedLength = pDlg.BiBrDM.GetBarcodeArrayLength
                         ' Reconstruct the found string
-                        For myIni As Short = 0 To CType(decodedLength - 1, Short)
+                        For myIni As Short = 0 To decodedLength - 1
                             dmStr = dmStr & Convert.ToChar(pDlg.BiBrDM.GetBarcodeArrayElementA(myIni))
                         Next
                         ' Right and Bottom are inclusive, e.g. left 100 with width 50 gives a

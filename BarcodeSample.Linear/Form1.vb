@@ -1171,7 +1171,7 @@ Public Class Form1
                         iResult = mView.BiBrw1D.AutomaticReadSkewedBarCode(hDib)
 
                         If iResult <> 0 Then
-                            nSearchNum = CInt(nSearchNum + 1)
+                            nSearchNum = nSearchNum + 1
                         End If
                     End If
                 Next
@@ -1220,7 +1220,7 @@ Public Class Form1
                               MessageBoxIcon.Information)
                             ' Counts only successful decodes, so labels stay consecutive when some
                             ' candidates fail.
-                            nSearchCntr = CInt(nSearchCntr + 1)
+                            nSearchCntr = nSearchCntr + 1
                         End If
 
                     End If

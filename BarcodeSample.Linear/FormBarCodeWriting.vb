@@ -593,7 +593,7 @@ Public Class FormBarCodeWriting
                 pview.BiBrw1D.RectHorizontalSize = 0
                 pview.BiBrw1D.RectVerticalSize = 0
                 pview.BiBrw1D.BarcodeStandard = IDC_COMBO_CODING.SelectedIndex
-                m_Width = CDbl(pview.BiBrw1D.GetBarCodeWidth(hDIB, EDTString.Text, BarWidth, SpaceWidth, Ratio, EmptySize, iOpacity, bShowText))
+                m_Width = pview.BiBrw1D.GetBarCodeWidth(hDIB, EDTString.Text, BarWidth, SpaceWidth, Ratio, EmptySize, iOpacity, bShowText)
                 ' Height is a third of the measured width, so 600 pixels wide gives 200 high.
                 m_Height = m_Width / 3
             Else

@@ -225,7 +225,7 @@ L1:
         Dim pDoc As MDIDoc
         pDoc = New MDIDoc(hDib, Me, szCaption)
 
-        Return CType(pDoc, MDIDoc)
+        Return pDoc
 
     End Function
 

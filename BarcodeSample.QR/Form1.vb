@@ -617,7 +617,7 @@ BMPError:
 				' The first pass counts elements whose checksum is 0. With 3 detected and 1
 				' failing, the message says "Barcode(s) Found : 2".
 				For i = 0 To nBarcodes - 1
-					bElement = ActiveChild.BiBrQR.GetQRStructElement(codeword, CType(i, Short))
+					bElement = ActiveChild.BiBrQR.GetQRStructElement(codeword, i)
 
 					If ActiveChild.BiBrQR.GetCheckSumOK() = 0 Then
 						iCheckSumOK = iCheckSumOK + 1
@@ -634,7 +634,7 @@ BMPError:
 				' to n to match the count shown above.
 				For i = 0 To nBarcodes - 1
 					nElementLen = 0
-					bElement = ActiveChild.BiBrQR.GetQRStructElement(codeword, CType(i, Short))
+					bElement = ActiveChild.BiBrQR.GetQRStructElement(codeword, i)
 
 					If bElement = True And ActiveChild.BiBrQR.GetCheckSumOK() <> 0 Then
 						nElementLen = ActiveChild.BiBrQR.GetBarcodeArrayLength

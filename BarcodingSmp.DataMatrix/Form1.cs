@@ -913,7 +913,7 @@ namespace BarcodingSmp
 							return;
 						}
 					}
-					retCode = ((int)frm.BiBwDM.WriteDataMatrix(hDib, (short)fDlg.rLeft, (short)fDlg.rTop));
+					retCode = frm.BiBwDM.WriteDataMatrix(hDib, (short)fDlg.rLeft, (short)fDlg.rTop);
 				}
 				this.Cursor = System.Windows.Forms.Cursors.Default;
 				switch(frm.BiBwDM.ErrorCode)
@@ -986,7 +986,7 @@ namespace BarcodingSmp
 				
 				// A positive return is a handle to the list of found matrices; it is passed to
 				// every per-barcode call and released with the barcode count after the loop.
-				nRetCode = ((int)(frm.BiBrDM.ReadAllDataMatricesOnImage (hDib)));
+				nRetCode = frm.BiBrDM.ReadAllDataMatricesOnImage (hDib);
 
 				nBarcodeNum = frm.BiBrDM.GetBarcodeNum();
 
@@ -1003,7 +1003,7 @@ namespace BarcodingSmp
 					{					
 						int nDMLen;
 
-						bret =  frm.BiBrDM.DetermineDataMatrixStringLength((long)nRetCode, i); 
+						bret =  frm.BiBrDM.DetermineDataMatrixStringLength(nRetCode, i); 
 
 						nDMLen = frm.BiBrDM.GetDataMatrixStringLength();
 						if(bret == true)
@@ -1012,7 +1012,7 @@ namespace BarcodingSmp
 							bSuccess = frm.BiBrDM.SetBarcodeArrayLength(nDMLen);
 							if(bSuccess == true)
 							{
-								bret = frm.BiBrDM.GetDataMatrixStructElement((long)nRetCode, i); 
+								bret = frm.BiBrDM.GetDataMatrixStructElement(nRetCode, i); 
 								nCheckSumOK = frm.BiBrDM.GetCheckSumOK();
 								nAngle = frm.BiBrDM.GetAngle();
 							}
@@ -1074,7 +1074,7 @@ namespace BarcodingSmp
 								System.Windows.Forms.MessageBoxIcon.Error);
 						}
 					}
-					frm.BiBrDM.ReleaseDataMatrixStruct((long)nRetCode, nBarcodeNum);
+					frm.BiBrDM.ReleaseDataMatrixStruct(nRetCode, nBarcodeNum);
 				}
 				else
 				{

@@ -717,7 +717,7 @@ namespace BarcodingSmp
                         for (int i = 0; i < this.DataMatrixStr.Length; i++)
                         {
                             // Each character is passed as its low byte, so '0' becomes 48.
-                            sBarcodeChar = (short)((byte)this.DataMatrixStr[i]);
+                            sBarcodeChar = (byte)this.DataMatrixStr[i];
 
                             bSucceed = doc.BiBwDM.SetBarcodeArrayElementAt(i, sBarcodeChar);
 

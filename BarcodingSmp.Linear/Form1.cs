@@ -1934,8 +1934,8 @@ namespace BarcodingSmp
 					hDIB, 
 					objFormBarDetect.DilationSize, 
 					objFormBarDetect.MinBarNum, 
-					(double)objFormBarDetect.MinSideRatio/10, 
-					(double)objFormBarDetect.MaxDistanceRatio/10, 
+					objFormBarDetect.MinSideRatio/10, 
+					objFormBarDetect.MaxDistanceRatio/10, 
 					objFormBarDetect.EnlargePercent,
 					objFormBarDetect.MaxAngleDiff);
 

@@ -1047,7 +1047,7 @@ namespace BarcodingSmp
 				}
 				else
 				{
-					Int64 pDib = (long) oDoc.BIDisp.hDib;
+					Int64 pDib = oDoc.BIDisp.hDib;
 					oDoc.BiBrw1D.RectLeftTopX = 0;
 					oDoc.BiBrw1D.RectLeftTopY = 0;
 					oDoc.BiBrw1D.RectHorizontalSize = 0;

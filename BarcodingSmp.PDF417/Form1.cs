@@ -821,7 +821,7 @@ namespace BarcodingSmp
 						// The cast keeps only the low byte of each char. 'é' (U+00E9) becomes 233,
 						// and U+0141 becomes 0x41.
 						byte b=(byte)frm.P417Str[i];
-						ok = doc.ElnoRel.SetBarcodeArrayElementAt(i,(short) b);
+						ok = doc.ElnoRel.SetBarcodeArrayElementAt(i, b);
 						if (!ok)
 						{
 							//error setting element 

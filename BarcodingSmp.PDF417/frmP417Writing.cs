@@ -811,7 +811,7 @@ namespace BarcodingSmp
                             // The cast keeps only the low 8 bits of each UTF-16 character. A
                             // character above 255 turns into a different byte value.
                             bTemp = (byte)(P417Str[i]);
-                            bResult = pDoc.ElnoRel.SetBarcodeArrayElementAt(i, ((short)(bTemp)));
+                            bResult = pDoc.ElnoRel.SetBarcodeArrayElementAt(i, bTemp);
                             if (bResult == false)
                             {
                                 System.Windows.Forms.MessageBox.Show("Element setting error in array!", 
@@ -971,7 +971,7 @@ namespace BarcodingSmp
             CreateOutput();
             // Maps page pixels to preview pixels. Because the loop scales both sides alike, the
             // width ratio also holds for heights.
-            double zoomRatio = (double)dwWidth / (double)m_dwWidth;
+            double zoomRatio = dwWidth / m_dwWidth;
 
             long rectLeft = left + (long)(zoomRatio * rLeft);
             long rectTop = top + (long)(zoomRatio * rTop);

@@ -495,7 +495,7 @@ namespace BarcodingSmp
 				short iBPS = dlgNewDIB.iBPS;
 				bool iColorIsWhite = dlgNewDIB.iColorIsWhite;
 
-				long hDib = (long)BiDIB.CreateEmptyDIB(iHORSIZE, iVERSIZE, (short)iHORRES, (short)iVERRES, iBPS, iColorIsWhite);
+				long hDib = BiDIB.CreateEmptyDIB(iHORSIZE, iVERSIZE, (short)iHORRES, (short)iVERRES, iBPS, iColorIsWhite);
 
 				if( hDib > 0 )
 				{
@@ -665,7 +665,7 @@ namespace BarcodingSmp
 		{
 			MDIDocument pDocChild = (MDIDocument)this.ActiveMdiChild;
 
-			long hDib = (long)pDocChild.BIDisp.hDib;
+			long hDib = pDocChild.BIDisp.hDib;
 			string szFileName = pDocChild.GetDocument().m_szFileName;
 			int iType = pDocChild.GetDocument().m_iImageFormat;
 
@@ -716,7 +716,7 @@ namespace BarcodingSmp
 		{						
 			MDIDocument pDocChild = (MDIDocument)this.ActiveMdiChild;
 
-			long hDib = (long)pDocChild.BIDisp.hDib;
+			long hDib = pDocChild.BIDisp.hDib;
 			short iCompression = 201;
 			SaveFileDialog dlg = new SaveFileDialog();
 			dlg.Filter = "TIFF Files (*.tif)|*.tif|Bitmap Files (*.bmp)|*.bmp";
@@ -897,7 +897,7 @@ namespace BarcodingSmp
 						// The unchecked cast keeps only the low 8 bits of each character, so
 						// characters above 255 are not written as typed.
 						Byte c = (byte)dlg.QRStr[i];
-						bRes = ptrDoc.BiBwQR.SetBarcodeArrayElementAt(i, (short)c);
+						bRes = ptrDoc.BiBwQR.SetBarcodeArrayElementAt(i, c);
 						if(!bRes)
 						{
 							MessageBox.Show("Element setting error in array!", "Barcode QR Sample", MessageBoxButtons.OK, MessageBoxIcon.Error);
@@ -906,7 +906,7 @@ namespace BarcodingSmp
 						}
 					}
 
-					data = ptrDoc.BiBwQR.WriteQRBarcode((long)hDib, (short)dlg.rLeft, (short)dlg.rTop);
+					data = ptrDoc.BiBwQR.WriteQRBarcode(hDib, (short)dlg.rLeft, (short)dlg.rTop);
 				}		
 
 				this.Cursor = Cursors.Default;
@@ -975,7 +975,7 @@ namespace BarcodingSmp
 
 				this.Cursor = Cursors.WaitCursor;
 
-				lpQRStruct = ptrDoc.BiBrQR.ReadAllQRBarcodesOnImage ( (long)hDib );
+				lpQRStruct = ptrDoc.BiBrQR.ReadAllQRBarcodesOnImage ( hDib );
 				iQRsFound = (short)ptrDoc.BiBrQR.GetBarcodeNum();
 
 				this.Cursor = Cursors.Default;
@@ -986,7 +986,7 @@ namespace BarcodingSmp
 					// before the per-code messages show "k/n".
 					for (short i = 0 ; i < iQRsFound ; i++ )
 					{
-						bool bValid = ptrDoc.BiBrQR.GetQRStructElement( (long)lpQRStruct, i );
+						bool bValid = ptrDoc.BiBrQR.GetQRStructElement( lpQRStruct, i );
 
 						if ( ptrDoc.BiBrQR.GetCheckSumOK() == 0 )
 						{
@@ -1003,7 +1003,7 @@ namespace BarcodingSmp
 
 					for (short i = 0 ; i < iQRsFound ; i++ )
 					{
-						bool bValid = ptrDoc.BiBrQR.GetQRStructElement( (long)lpQRStruct, i );
+						bool bValid = ptrDoc.BiBrQR.GetQRStructElement( lpQRStruct, i );
 
 						// The second pass shows only valid elements with a good checksum, matching
 						// the count above.
@@ -1047,7 +1047,7 @@ namespace BarcodingSmp
 				
 					// Released only when the read returned a structure, with the same count that
 					// was found.
-					ptrDoc.BiBrQR.ReleaseQRStruct( (long)lpQRStruct, (short)iQRsFound );
+					ptrDoc.BiBrQR.ReleaseQRStruct( lpQRStruct, iQRsFound );
 				}
 				else
 				{

@@ -897,10 +897,10 @@ namespace BarcodingSmp
 					m_XOffset = m_t;
 					break;
 				case 1:  // mm
-					m_XOffset = (double)m_t * m_xDPI / 25.4;
+					m_XOffset = m_t * m_xDPI / 25.4;
 					break;
 				case 2:	// inch/100
-					m_XOffset = (double)m_t * m_xDPI / 100.0;
+					m_XOffset = m_t * m_xDPI / 100.0;
 					break;
 			}
 
@@ -933,10 +933,10 @@ namespace BarcodingSmp
                     m_YOffset = x;
                     break;
                 case 1: // millimeter
-                    m_YOffset = (double)x * m_yDPI / 25.4;
+                    m_YOffset = x * m_yDPI / 25.4;
                     break;
                 case 2: // inch/100
-                    m_YOffset = (double)x * m_yDPI / 100.0;
+                    m_YOffset = x * m_yDPI / 100.0;
                     break;
             }
             ShowPreView();
