@@ -535,6 +535,7 @@ L1:
                         ' On failure the array length is reset to 0, so no partial data is left on
                         ' the control.
                         CurView.ElnoRel.SetBarcodeArrayLength(0)
+                        Cursor = System.Windows.Forms.Cursors.Default
                         Return
                     End If
                 Next
