@@ -642,6 +642,7 @@ L1:
                         ' Resets the array length to 0 before leaving, so a half-filled array is
                         ' not reused.
                         pDoc.BiBwDM.SetBarcodeArrayLength(0)
+                        Cursor = Cursors.Default
                         Exit Sub
                     End If
                 Next ini

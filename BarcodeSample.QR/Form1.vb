@@ -724,6 +724,7 @@ BMPError:
 						MessageBox.Show("Element setting error in array!", "Barcode QR Sample", _
 							MessageBoxButtons.OK, MessageBoxIcon.Error)
 						ActiveChild.BiBwQR.SetBarcodeArrayLength(0)
+						Cursor = Cursors.Default
 						Exit Sub
 					End If
 				Next i

@@ -910,6 +910,7 @@ namespace BarcodingSmp
 							// Resets the control's array so the partially filled buffer is not
 							// kept for the next write.
 							frm.BiBwDM.SetBarcodeArrayLength(0);
+							this.Cursor = System.Windows.Forms.Cursors.Default;
 							return;
 						}
 					}

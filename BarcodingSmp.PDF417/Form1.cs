@@ -828,6 +828,7 @@ namespace BarcodingSmp
 							System.Windows.Forms.MessageBox.Show("Element setting error in array!",
 								"Barcode PDF-417 Sample", MessageBoxButtons.OK, MessageBoxIcon.Stop);
 							doc.ElnoRel.SetBarcodeArrayLength(0); //release memory for barcode data
+							this.Cursor = Cursors.Default;
 							return;
 						}
 					} //for i

@@ -902,6 +902,7 @@ namespace BarcodingSmp
 						{
 							MessageBox.Show("Element setting error in array!", "Barcode QR Sample", MessageBoxButtons.OK, MessageBoxIcon.Error);
 							ptrDoc.BiBwQR.SetBarcodeArrayLength(0);
+							this.Cursor = Cursors.Default;
 							return;
 						}
 					}
